@@ -355,9 +355,9 @@ Partial Public Class AxMsRdpClient2
 		End Set
 	End Property
 	''' <summary>
-	''' For each event, VB creates a hidden field named after the event plus "Event". The Raise
-	''' functions below read OnConfirmCloseEvent, OnReceivedTSPublicKeyEvent and
-	''' OnAutoReconnectingEvent directly, so renaming those events breaks them.
+	''' VB cannot declare an event whose handler returns a value, so the three answering handlers
+	''' are the public delegate fields OnConfirmCloseEvent, OnReceivedTSPublicKeyEvent and
+	''' OnAutoReconnectingEvent. The Raise functions below read them directly.
 	''' </summary>
 	Public Event OnConnecting As System.EventHandler
 	Public Event OnConnected As System.EventHandler
@@ -377,9 +377,9 @@ Partial Public Class AxMsRdpClient2
 	''' This and the next two events have handlers that return a value, so they are raised through
 	''' the functions further down rather than with RaiseEvent.
 	''' </summary>
-	Public Event OnConfirmClose As IMsTscAxEvents_OnConfirmCloseEventHandler
-	Public Event OnReceivedTSPublicKey As IMsTscAxEvents_OnReceivedTSPublicKeyEventHandler
-	Public Event OnAutoReconnecting As IMsTscAxEvents_OnAutoReconnectingEventHandler
+	Public OnConfirmCloseEvent As IMsTscAxEvents_OnConfirmCloseEventHandler
+	Public OnReceivedTSPublicKeyEvent As IMsTscAxEvents_OnReceivedTSPublicKeyEventHandler
+	Public OnAutoReconnectingEvent As IMsTscAxEvents_OnAutoReconnectingEventHandler
 	Public Event OnAuthenticationWarningDisplayed As System.EventHandler
 	Public Event OnAuthenticationWarningDismissed As System.EventHandler
 	Public Event OnRemoteProgramResult As IMsTscAxEvents_OnRemoteProgramResultEventHandler
@@ -582,9 +582,8 @@ Partial Public Class AxMsRdpClient2
 	''' counts.
 	''' </summary>
 	Friend Function RaiseOnOnAutoReconnecting(ByVal sender As Object, ByVal e As IMsTscAxEvents_OnAutoReconnectingEvent) As MSTSCLib.AutoReconnectContinueState
-		' OnAutoReconnectingEvent is the hidden delegate field that VB creates for the
-		' OnAutoReconnecting event. It is invoked directly because RaiseEvent cannot return a
-		' value.
+		' OnAutoReconnectingEvent is the public delegate field of the handler. It is invoked
+		' directly because RaiseEvent cannot return a value.
 		If Not OnAutoReconnectingEvent Is Nothing Then
 			RaiseOnOnAutoReconnecting = OnAutoReconnectingEvent(sender, e)
 		Else

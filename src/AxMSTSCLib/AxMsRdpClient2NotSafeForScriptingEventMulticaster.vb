@@ -24,15 +24,15 @@ Public Class AxMsRdpClient2NotSafeForScriptingEventMulticaster
 	''' </summary>
 	Public Overridable Sub OnConnecting() Implements MSTSCLib.IMsTscAxEvents.OnConnecting
 		Dim e1 As System.EventArgs = New System.EventArgs
-		Call parent.OnConnecting(parent, e1)
+		Call parent.RaiseOnConnecting(parent, e1)
 	End Sub
 	Public Overridable Sub OnConnected() Implements MSTSCLib.IMsTscAxEvents.OnConnected
 		Dim e2 As System.EventArgs = New System.EventArgs
-		Call parent.OnConnected(parent, e2)
+		Call parent.RaiseOnConnected(parent, e2)
 	End Sub
 	Public Overridable Sub OnLoginComplete() Implements MSTSCLib.IMsTscAxEvents.OnLoginComplete
 		Dim e3 As System.EventArgs = New System.EventArgs
-		Call parent.OnLoginComplete(parent, e3)
+		Call parent.RaiseOnLoginComplete(parent, e3)
 	End Sub
 	''' <summary>
 	''' discReason is passed along as received, with no mapping or range check. The same holds for
@@ -40,15 +40,15 @@ Public Class AxMsRdpClient2NotSafeForScriptingEventMulticaster
 	''' </summary>
 	Public Overridable Sub OnDisconnected(ByVal discReason As Integer) Implements MSTSCLib.IMsTscAxEvents.OnDisconnected
 		Dim e4 As IMsTscAxEvents_OnDisconnectedEvent = New AxMSTSCLib.IMsTscAxEvents_OnDisconnectedEvent(discReason)
-		Call parent.OnDisconnected(parent, e4)
+		Call parent.RaiseOnDisconnected(parent, e4)
 	End Sub
 	Public Overridable Sub OnEnterFullScreenMode() Implements MSTSCLib.IMsTscAxEvents.OnEnterFullScreenMode
 		Dim e5 As System.EventArgs = New System.EventArgs
-		Call parent.OnEnterFullScreenMode(parent, e5)
+		Call parent.RaiseOnEnterFullScreenMode(parent, e5)
 	End Sub
 	Public Overridable Sub OnLeaveFullScreenMode() Implements MSTSCLib.IMsTscAxEvents.OnLeaveFullScreenMode
 		Dim e6 As System.EventArgs = New System.EventArgs
-		Call parent.OnLeaveFullScreenMode(parent, e6)
+		Call parent.RaiseOnLeaveFullScreenMode(parent, e6)
 	End Sub
 	''' <summary>
 	''' chanName and data are forwarded exactly as the client supplied them, including empty or
@@ -56,35 +56,35 @@ Public Class AxMsRdpClient2NotSafeForScriptingEventMulticaster
 	''' </summary>
 	Public Overridable Sub OnChannelReceivedData(ByVal chanName As String, ByVal data As String) Implements MSTSCLib.IMsTscAxEvents.OnChannelReceivedData
 		Dim e7 As IMsTscAxEvents_OnChannelReceivedDataEvent = New AxMSTSCLib.IMsTscAxEvents_OnChannelReceivedDataEvent(chanName, data)
-		Call parent.OnChannelReceivedData(parent, e7)
+		Call parent.RaiseOnChannelReceivedData(parent, e7)
 	End Sub
 	Public Overridable Sub OnRequestGoFullScreen() Implements MSTSCLib.IMsTscAxEvents.OnRequestGoFullScreen
 		Dim e8 As System.EventArgs = New System.EventArgs
-		Call parent.OnRequestGoFullScreen(parent, e8)
+		Call parent.RaiseOnRequestGoFullScreen(parent, e8)
 	End Sub
 	Public Overridable Sub OnRequestLeaveFullScreen() Implements MSTSCLib.IMsTscAxEvents.OnRequestLeaveFullScreen
 		Dim e9 As System.EventArgs = New System.EventArgs
-		Call parent.OnRequestLeaveFullScreen(parent, e9)
+		Call parent.RaiseOnRequestLeaveFullScreen(parent, e9)
 	End Sub
 	Public Overridable Sub OnFatalError(ByVal errorCode As Integer) Implements MSTSCLib.IMsTscAxEvents.OnFatalError
 		Dim e10 As IMsTscAxEvents_OnFatalErrorEvent = New AxMSTSCLib.IMsTscAxEvents_OnFatalErrorEvent(errorCode)
-		Call parent.OnFatalError(parent, e10)
+		Call parent.RaiseOnFatalError(parent, e10)
 	End Sub
 	Public Overridable Sub OnWarning(ByVal warningCode As Integer) Implements MSTSCLib.IMsTscAxEvents.OnWarning
 		Dim e11 As IMsTscAxEvents_OnWarningEvent = New AxMSTSCLib.IMsTscAxEvents_OnWarningEvent(warningCode)
-		Call parent.OnWarning(parent, e11)
+		Call parent.RaiseOnWarning(parent, e11)
 	End Sub
 	Public Overridable Sub OnRemoteDesktopSizeChange(ByVal width As Integer, ByVal height As Integer) Implements MSTSCLib.IMsTscAxEvents.OnRemoteDesktopSizeChange
 		Dim e12 As IMsTscAxEvents_OnRemoteDesktopSizeChangeEvent = New AxMSTSCLib.IMsTscAxEvents_OnRemoteDesktopSizeChangeEvent(width, height)
-		Call parent.OnRemoteDesktopSizeChange(parent, e12)
+		Call parent.RaiseOnRemoteDesktopSizeChange(parent, e12)
 	End Sub
 	Public Overridable Sub OnIdleTimeoutNotification() Implements MSTSCLib.IMsTscAxEvents.OnIdleTimeoutNotification
 		Dim e13 As System.EventArgs = New System.EventArgs
-		Call parent.OnIdleTimeoutNotification(parent, e13)
+		Call parent.RaiseOnIdleTimeoutNotification(parent, e13)
 	End Sub
 	Public Overridable Sub OnRequestContainerMinimize() Implements MSTSCLib.IMsTscAxEvents.OnRequestContainerMinimize
 		Dim e14 As System.EventArgs = New System.EventArgs
-		Call parent.OnRequestContainerMinimize(parent, e14)
+		Call parent.RaiseOnRequestContainerMinimize(parent, e14)
 	End Sub
 	''' <summary>
 	''' The client waits for this result. Whatever parent.OnConfirmClose returns is handed back
@@ -93,7 +93,7 @@ Public Class AxMsRdpClient2NotSafeForScriptingEventMulticaster
 	''' </summary>
 	Public Overridable Function OnConfirmClose() As Boolean Implements MSTSCLib.IMsTscAxEvents.OnConfirmClose
 		Dim e15 As IMsTscAxEvents_OnConfirmCloseEvent = New AxMSTSCLib.IMsTscAxEvents_OnConfirmCloseEvent
-		Dim m As Boolean = parent.OnConfirmClose(parent, e15)
+		Dim m As Boolean = parent.RaiseOnConfirmClose(parent, e15)
 		OnConfirmClose = m
 	End Function
 	''' <summary>
@@ -102,7 +102,7 @@ Public Class AxMsRdpClient2NotSafeForScriptingEventMulticaster
 	''' </summary>
 	Public Overridable Function OnReceivedTSPublicKey(ByVal publicKey As String) As Boolean Implements MSTSCLib.IMsTscAxEvents.OnReceivedTSPublicKey
 		Dim e16 As IMsTscAxEvents_OnReceivedTSPublicKeyEvent = New AxMSTSCLib.IMsTscAxEvents_OnReceivedTSPublicKeyEvent(publicKey)
-		Dim m As Boolean = parent.OnReceivedTSPublicKey(parent, e16)
+		Dim m As Boolean = parent.RaiseOnReceivedTSPublicKey(parent, e16)
 		OnReceivedTSPublicKey = m
 	End Function
 	''' <summary>
@@ -112,24 +112,24 @@ Public Class AxMsRdpClient2NotSafeForScriptingEventMulticaster
 	''' </summary>
 	Public Overridable Function OnAutoReconnecting(ByVal disconnectReason As Integer, ByVal attemptCount As Integer) As MSTSCLib.AutoReconnectContinueState Implements MSTSCLib.IMsTscAxEvents.OnAutoReconnecting
 		Dim e17 As IMsTscAxEvents_OnAutoReconnectingEvent = New AxMSTSCLib.IMsTscAxEvents_OnAutoReconnectingEvent(disconnectReason, attemptCount)
-		Dim m As MSTSCLib.AutoReconnectContinueState = parent.OnAutoReconnecting(parent, e17)
+		Dim m As MSTSCLib.AutoReconnectContinueState = parent.RaiseOnAutoReconnecting(parent, e17)
 		OnAutoReconnecting = m
 	End Function
 	Public Overridable Sub OnAuthenticationWarningDisplayed() Implements MSTSCLib.IMsTscAxEvents.OnAuthenticationWarningDisplayed
 		Dim e18 As System.EventArgs = New System.EventArgs
-		Call parent.OnAuthenticationWarningDisplayed(parent, e18)
+		Call parent.RaiseOnAuthenticationWarningDisplayed(parent, e18)
 	End Sub
 	Public Overridable Sub OnAuthenticationWarningDismissed() Implements MSTSCLib.IMsTscAxEvents.OnAuthenticationWarningDismissed
 		Dim e19 As System.EventArgs = New System.EventArgs
-		Call parent.OnAuthenticationWarningDismissed(parent, e19)
+		Call parent.RaiseOnAuthenticationWarningDismissed(parent, e19)
 	End Sub
 	Public Overridable Sub OnRemoteProgramResult(ByVal bstrRemoteProgram As String, ByVal lError As MSTSCLib.RemoteProgramResult, ByVal vbIsExecutable As Boolean) Implements MSTSCLib.IMsTscAxEvents.OnRemoteProgramResult
 		Dim e20 As IMsTscAxEvents_OnRemoteProgramResultEvent = New AxMSTSCLib.IMsTscAxEvents_OnRemoteProgramResultEvent(bstrRemoteProgram, lError, vbIsExecutable)
-		Call parent.OnRemoteProgramResult(parent, e20)
+		Call parent.RaiseOnRemoteProgramResult(parent, e20)
 	End Sub
 	Public Overridable Sub OnRemoteProgramDisplayed(ByVal vbDisplayed As Boolean, ByVal uDisplayInformation As UInteger) Implements MSTSCLib.IMsTscAxEvents.OnRemoteProgramDisplayed
 		Dim e21 As IMsTscAxEvents_OnRemoteProgramDisplayedEvent = New AxMSTSCLib.IMsTscAxEvents_OnRemoteProgramDisplayedEvent(vbDisplayed, uDisplayInformation)
-		Call parent.OnRemoteProgramDisplayed(parent, e21)
+		Call parent.RaiseOnRemoteProgramDisplayed(parent, e21)
 	End Sub
 	''' <summary>
 	''' This is the only handler with a ByRef argument, which is why it alone needs a write-back
@@ -137,7 +137,7 @@ Public Class AxMsRdpClient2NotSafeForScriptingEventMulticaster
 	''' </summary>
 	Public Overridable Sub OnRemoteWindowDisplayed(ByVal vbDisplayed As Boolean, ByRef hwnd As MSTSCLib._RemotableHandle, ByVal windowAttribute As MSTSCLib.RemoteWindowDisplayedAttribute) Implements MSTSCLib.IMsTscAxEvents.OnRemoteWindowDisplayed
 		Dim e22 As IMsTscAxEvents_OnRemoteWindowDisplayedEvent = New AxMSTSCLib.IMsTscAxEvents_OnRemoteWindowDisplayedEvent(vbDisplayed, hwnd, windowAttribute)
-		Call parent.OnRemoteWindowDisplayed(parent, e22)
+		Call parent.RaiseOnRemoteWindowDisplayed(parent, e22)
 		' hwnd is passed ByRef, so the value in e22.hwnd is copied back after the handlers run.
 		' Any change a handler makes to the handle in the event args then reaches the client.
 		' Without this line such changes would be lost.
@@ -145,39 +145,39 @@ Public Class AxMsRdpClient2NotSafeForScriptingEventMulticaster
 	End Sub
 	Public Overridable Sub OnLogonError(ByVal lError As Integer) Implements MSTSCLib.IMsTscAxEvents.OnLogonError
 		Dim e23 As IMsTscAxEvents_OnLogonErrorEvent = New AxMSTSCLib.IMsTscAxEvents_OnLogonErrorEvent(lError)
-		Call parent.OnLogonError(parent, e23)
+		Call parent.RaiseOnLogonError(parent, e23)
 	End Sub
 	Public Overridable Sub OnFocusReleased(ByVal iDirection As Integer) Implements MSTSCLib.IMsTscAxEvents.OnFocusReleased
 		Dim e24 As IMsTscAxEvents_OnFocusReleasedEvent = New AxMSTSCLib.IMsTscAxEvents_OnFocusReleasedEvent(iDirection)
-		Call parent.OnFocusReleased(parent, e24)
+		Call parent.RaiseOnFocusReleased(parent, e24)
 	End Sub
 	Public Overridable Sub OnUserNameAcquired(ByVal bstrUserName As String) Implements MSTSCLib.IMsTscAxEvents.OnUserNameAcquired
 		Dim e25 As IMsTscAxEvents_OnUserNameAcquiredEvent = New AxMSTSCLib.IMsTscAxEvents_OnUserNameAcquiredEvent(bstrUserName)
-		Call parent.OnUserNameAcquired(parent, e25)
+		Call parent.RaiseOnUserNameAcquired(parent, e25)
 	End Sub
 	Public Overridable Sub OnMouseInputModeChanged(ByVal fMouseModeRelative As Boolean) Implements MSTSCLib.IMsTscAxEvents.OnMouseInputModeChanged
 		Dim e26 As IMsTscAxEvents_OnMouseInputModeChangedEvent = New AxMSTSCLib.IMsTscAxEvents_OnMouseInputModeChangedEvent(fMouseModeRelative)
-		Call parent.OnMouseInputModeChanged(parent, e26)
+		Call parent.RaiseOnMouseInputModeChanged(parent, e26)
 	End Sub
 	Public Overridable Sub OnServiceMessageReceived(ByVal serviceMessage As String) Implements MSTSCLib.IMsTscAxEvents.OnServiceMessageReceived
 		Dim e27 As IMsTscAxEvents_OnServiceMessageReceivedEvent = New AxMSTSCLib.IMsTscAxEvents_OnServiceMessageReceivedEvent(serviceMessage)
-		Call parent.OnServiceMessageReceived(parent, e27)
+		Call parent.RaiseOnServiceMessageReceived(parent, e27)
 	End Sub
 	Public Overridable Sub OnConnectionBarPullDown() Implements MSTSCLib.IMsTscAxEvents.OnConnectionBarPullDown
 		Dim e28 As System.EventArgs = New System.EventArgs
-		Call parent.OnConnectionBarPullDown(parent, e28)
+		Call parent.RaiseOnConnectionBarPullDown(parent, e28)
 	End Sub
 	Public Overridable Sub OnNetworkStatusChanged(ByVal qualityLevel As UInteger, ByVal bandwidth As Integer, ByVal rtt As Integer) Implements MSTSCLib.IMsTscAxEvents.OnNetworkStatusChanged
 		Dim e29 As IMsTscAxEvents_OnNetworkStatusChangedEvent = New AxMSTSCLib.IMsTscAxEvents_OnNetworkStatusChangedEvent(qualityLevel, bandwidth, rtt)
-		Call parent.OnNetworkStatusChanged(parent, e29)
+		Call parent.RaiseOnNetworkStatusChanged(parent, e29)
 	End Sub
 	Public Overridable Sub OnDevicesButtonPressed() Implements MSTSCLib.IMsTscAxEvents.OnDevicesButtonPressed
 		Dim e30 As System.EventArgs = New System.EventArgs
-		Call parent.OnDevicesButtonPressed(parent, e30)
+		Call parent.RaiseOnDevicesButtonPressed(parent, e30)
 	End Sub
 	Public Overridable Sub OnAutoReconnected() Implements MSTSCLib.IMsTscAxEvents.OnAutoReconnected
 		Dim e31 As System.EventArgs = New System.EventArgs
-		Call parent.OnAutoReconnected(parent, e31)
+		Call parent.RaiseOnAutoReconnected(parent, e31)
 	End Sub
 	''' <summary>
 	''' Unlike OnAutoReconnecting, this notification returns nothing to the client. Handlers can
@@ -185,7 +185,7 @@ Public Class AxMsRdpClient2NotSafeForScriptingEventMulticaster
 	''' </summary>
 	Public Overridable Sub OnAutoReconnecting2(ByVal disconnectReason As Integer, ByVal networkAvailable As Boolean, ByVal attemptCount As Integer, ByVal maxAttemptCount As Integer) Implements MSTSCLib.IMsTscAxEvents.OnAutoReconnecting2
 		Dim e32 As IMsTscAxEvents_OnAutoReconnecting2Event = New AxMSTSCLib.IMsTscAxEvents_OnAutoReconnecting2Event(disconnectReason, networkAvailable, attemptCount, maxAttemptCount)
-		Call parent.OnAutoReconnecting2(parent, e32)
+		Call parent.RaiseOnAutoReconnecting2(parent, e32)
 	End Sub
 End Class
 End Namespace

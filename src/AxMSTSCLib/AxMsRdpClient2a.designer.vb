@@ -277,11 +277,11 @@ Partial Public Class AxMsRdpClient2a
 
     Public Event OnRequestContainerMinimize As System.EventHandler
 
-    Public Event OnConfirmClose As IMsTscAxEvents_OnConfirmCloseEventHandler
+    Public OnConfirmCloseEvent As IMsTscAxEvents_OnConfirmCloseEventHandler
 
-    Public Event OnReceivedTSPublicKey As IMsTscAxEvents_OnReceivedTSPublicKeyEventHandler
+    Public OnReceivedTSPublicKeyEvent As IMsTscAxEvents_OnReceivedTSPublicKeyEventHandler
 
-    Public Event OnAutoReconnecting As IMsTscAxEvents_OnAutoReconnectingEventHandler
+    Public OnAutoReconnectingEvent As IMsTscAxEvents_OnAutoReconnectingEventHandler
 
     Public Event OnAuthenticationWarningDisplayed As System.EventHandler
 

@@ -28,32 +28,32 @@ Public Class AxMsRdpClient2aEventMulticaster
     ''' </summary>
     Public Overridable Sub OnConnecting() Implements IMsTscAxEvents.OnConnecting
         Dim e As New System.EventArgs()
-        parent.OnOnConnecting(parent, e)
+        parent.OnOnConnectingEventHandler(parent, e)
     End Sub
 
     Public Overridable Sub OnConnected() Implements IMsTscAxEvents.OnConnected
         Dim e As New System.EventArgs()
-        parent.OnOnConnected(parent, e)
+        parent.OnOnConnectedEventHandler(parent, e)
     End Sub
 
     Public Overridable Sub OnLoginComplete() Implements IMsTscAxEvents.OnLoginComplete
         Dim e As New System.EventArgs()
-        parent.OnOnLoginComplete(parent, e)
+        parent.OnOnLoginCompleteEventHandler(parent, e)
     End Sub
 
     Public Overridable Sub OnDisconnected(ByVal discReason As System.Int32) Implements IMsTscAxEvents.OnDisconnected
         Dim e As New IMsTscAxEvents_OnDisconnectedEvent(discReason)
-        parent.OnOnDisconnected(parent, e)
+        parent.OnOnDisconnectedEventHandler(parent, e)
     End Sub
 
     Public Overridable Sub OnEnterFullScreenMode() Implements IMsTscAxEvents.OnEnterFullScreenMode
         Dim e As New System.EventArgs()
-        parent.OnOnEnterFullScreenMode(parent, e)
+        parent.OnOnEnterFullScreenModeEventHandler(parent, e)
     End Sub
 
     Public Overridable Sub OnLeaveFullScreenMode() Implements IMsTscAxEvents.OnLeaveFullScreenMode
         Dim e As New System.EventArgs()
-        parent.OnOnLeaveFullScreenMode(parent, e)
+        parent.OnOnLeaveFullScreenModeEventHandler(parent, e)
     End Sub
 
     ''' <summary>
@@ -61,42 +61,42 @@ Public Class AxMsRdpClient2aEventMulticaster
     ''' </summary>
     Public Overridable Sub OnChannelReceivedData(ByVal chanName As System.String, ByVal data As System.String) Implements IMsTscAxEvents.OnChannelReceivedData
         Dim e As New IMsTscAxEvents_OnChannelReceivedDataEvent(chanName, data)
-        parent.OnOnChannelReceivedData(parent, e)
+        parent.OnOnChannelReceivedDataEventHandler(parent, e)
     End Sub
 
     Public Overridable Sub OnRequestGoFullScreen() Implements IMsTscAxEvents.OnRequestGoFullScreen
         Dim e As New System.EventArgs()
-        parent.OnOnRequestGoFullScreen(parent, e)
+        parent.OnOnRequestGoFullScreenEventHandler(parent, e)
     End Sub
 
     Public Overridable Sub OnRequestLeaveFullScreen() Implements IMsTscAxEvents.OnRequestLeaveFullScreen
         Dim e As New System.EventArgs()
-        parent.OnOnRequestLeaveFullScreen(parent, e)
+        parent.OnOnRequestLeaveFullScreenEventHandler(parent, e)
     End Sub
 
     Public Overridable Sub OnFatalError(ByVal errorCode As System.Int32) Implements IMsTscAxEvents.OnFatalError
         Dim e As New IMsTscAxEvents_OnFatalErrorEvent(errorCode)
-        parent.OnOnFatalError(parent, e)
+        parent.OnOnFatalErrorEventHandler(parent, e)
     End Sub
 
     Public Overridable Sub OnWarning(ByVal warningCode As System.Int32) Implements IMsTscAxEvents.OnWarning
         Dim e As New IMsTscAxEvents_OnWarningEvent(warningCode)
-        parent.OnOnWarning(parent, e)
+        parent.OnOnWarningEventHandler(parent, e)
     End Sub
 
     Public Overridable Sub OnRemoteDesktopSizeChange(ByVal width As System.Int32, ByVal height As System.Int32) Implements IMsTscAxEvents.OnRemoteDesktopSizeChange
         Dim e As New IMsTscAxEvents_OnRemoteDesktopSizeChangeEvent(width, height)
-        parent.OnOnRemoteDesktopSizeChange(parent, e)
+        parent.OnOnRemoteDesktopSizeChangeEventHandler(parent, e)
     End Sub
 
     Public Overridable Sub OnIdleTimeoutNotification() Implements IMsTscAxEvents.OnIdleTimeoutNotification
         Dim e As New System.EventArgs()
-        parent.OnOnIdleTimeoutNotification(parent, e)
+        parent.OnOnIdleTimeoutNotificationEventHandler(parent, e)
     End Sub
 
     Public Overridable Sub OnRequestContainerMinimize() Implements IMsTscAxEvents.OnRequestContainerMinimize
         Dim e As New System.EventArgs()
-        parent.OnOnRequestContainerMinimize(parent, e)
+        parent.OnOnRequestContainerMinimizeEventHandler(parent, e)
     End Sub
 
     ''' <summary>
@@ -105,7 +105,7 @@ Public Class AxMsRdpClient2aEventMulticaster
     ''' </summary>
     Public Overridable Function OnConfirmClose() As System.Boolean Implements IMsTscAxEvents.OnConfirmClose
         Dim e As New IMsTscAxEvents_OnConfirmCloseEvent()
-        Dim m As Boolean = parent.OnOnConfirmClose(parent, e)
+        Dim m As Boolean = parent.OnOnConfirmCloseEventHandler(parent, e)
         Return m
     End Function
 
@@ -115,7 +115,7 @@ Public Class AxMsRdpClient2aEventMulticaster
     ''' </summary>
     Public Overridable Function OnReceivedTSPublicKey(ByVal publicKey As System.String) As System.Boolean Implements IMsTscAxEvents.OnReceivedTSPublicKey
         Dim e As New IMsTscAxEvents_OnReceivedTSPublicKeyEvent(publicKey)
-        Dim m As Boolean = parent.OnOnReceivedTSPublicKey(parent, e)
+        Dim m As Boolean = parent.OnOnReceivedTSPublicKeyEventHandler(parent, e)
         Return m
     End Function
 
@@ -125,33 +125,33 @@ Public Class AxMsRdpClient2aEventMulticaster
     ''' </summary>
     Public Overridable Function OnAutoReconnecting(ByVal disconnectReason As System.Int32, ByVal attemptCount As System.Int32) As MSTSCLib.AutoReconnectContinueState Implements IMsTscAxEvents.OnAutoReconnecting
         Dim e As New IMsTscAxEvents_OnAutoReconnectingEvent(disconnectReason, attemptCount)
-        Dim m As MSTSCLib.AutoReconnectContinueState = parent.OnOnAutoReconnecting(parent, e)
+        Dim m As MSTSCLib.AutoReconnectContinueState = parent.OnOnAutoReconnectingEventHandler(parent, e)
         Return m
     End Function
 
     Public Overridable Sub OnAuthenticationWarningDisplayed() Implements IMsTscAxEvents.OnAuthenticationWarningDisplayed
         Dim e As New System.EventArgs()
-        parent.OnOnAuthenticationWarningDisplayed(parent, e)
+        parent.OnOnAuthenticationWarningDisplayedEventHandler(parent, e)
     End Sub
 
     Public Overridable Sub OnAuthenticationWarningDismissed() Implements IMsTscAxEvents.OnAuthenticationWarningDismissed
         Dim e As New System.EventArgs()
-        parent.OnOnAuthenticationWarningDismissed(parent, e)
+        parent.OnOnAuthenticationWarningDismissedEventHandler(parent, e)
     End Sub
 
     Public Overridable Sub OnRemoteProgramResult(ByVal bstrRemoteProgram As System.String, ByVal lError As MSTSCLib.RemoteProgramResult, ByVal vbIsExecutable As System.Boolean) Implements IMsTscAxEvents.OnRemoteProgramResult
         Dim e As New IMsTscAxEvents_OnRemoteProgramResultEvent(bstrRemoteProgram, lError, vbIsExecutable)
-        parent.OnOnRemoteProgramResult(parent, e)
+        parent.OnOnRemoteProgramResultEventHandler(parent, e)
     End Sub
 
     Public Overridable Sub OnRemoteProgramDisplayed(ByVal vbDisplayed As System.Boolean, ByVal uDisplayInformation As System.UInt32) Implements IMsTscAxEvents.OnRemoteProgramDisplayed
         Dim e As New IMsTscAxEvents_OnRemoteProgramDisplayedEvent(vbDisplayed, uDisplayInformation)
-        parent.OnOnRemoteProgramDisplayed(parent, e)
+        parent.OnOnRemoteProgramDisplayedEventHandler(parent, e)
     End Sub
 
     Public Overridable Sub OnRemoteWindowDisplayed(ByVal vbDisplayed As System.Boolean, ByRef hwnd As MSTSCLib._RemotableHandle, ByVal windowAttribute As MSTSCLib.RemoteWindowDisplayedAttribute) Implements IMsTscAxEvents.OnRemoteWindowDisplayed
         Dim e As New IMsTscAxEvents_OnRemoteWindowDisplayedEvent(vbDisplayed, hwnd, windowAttribute)
-        parent.OnOnRemoteWindowDisplayed(parent, e)
+        parent.OnOnRemoteWindowDisplayedEventHandler(parent, e)
         ' The handlers may replace e.hwnd, and assigning it back to the ByRef argument is the only
         ' way their change reaches the remote desktop client. Without this line, the client keeps
         ' the handle it passed in.
@@ -160,47 +160,47 @@ Public Class AxMsRdpClient2aEventMulticaster
 
     Public Overridable Sub OnLogonError(ByVal lError As System.Int32) Implements IMsTscAxEvents.OnLogonError
         Dim e As New IMsTscAxEvents_OnLogonErrorEvent(lError)
-        parent.OnOnLogonError(parent, e)
+        parent.OnOnLogonErrorEventHandler(parent, e)
     End Sub
 
     Public Overridable Sub OnFocusReleased(ByVal iDirection As System.Int32) Implements IMsTscAxEvents.OnFocusReleased
         Dim e As New IMsTscAxEvents_OnFocusReleasedEvent(iDirection)
-        parent.OnOnFocusReleased(parent, e)
+        parent.OnOnFocusReleasedEventHandler(parent, e)
     End Sub
 
     Public Overridable Sub OnUserNameAcquired(ByVal bstrUserName As System.String) Implements IMsTscAxEvents.OnUserNameAcquired
         Dim e As New IMsTscAxEvents_OnUserNameAcquiredEvent(bstrUserName)
-        parent.OnOnUserNameAcquired(parent, e)
+        parent.OnOnUserNameAcquiredEventHandler(parent, e)
     End Sub
 
     Public Overridable Sub OnMouseInputModeChanged(ByVal fMouseModeRelative As System.Boolean) Implements IMsTscAxEvents.OnMouseInputModeChanged
         Dim e As New IMsTscAxEvents_OnMouseInputModeChangedEvent(fMouseModeRelative)
-        parent.OnOnMouseInputModeChanged(parent, e)
+        parent.OnOnMouseInputModeChangedEventHandler(parent, e)
     End Sub
 
     Public Overridable Sub OnServiceMessageReceived(ByVal serviceMessage As System.String) Implements IMsTscAxEvents.OnServiceMessageReceived
         Dim e As New IMsTscAxEvents_OnServiceMessageReceivedEvent(serviceMessage)
-        parent.OnOnServiceMessageReceived(parent, e)
+        parent.OnOnServiceMessageReceivedEventHandler(parent, e)
     End Sub
 
     Public Overridable Sub OnConnectionBarPullDown() Implements IMsTscAxEvents.OnConnectionBarPullDown
         Dim e As New System.EventArgs()
-        parent.OnOnConnectionBarPullDown(parent, e)
+        parent.OnOnConnectionBarPullDownEventHandler(parent, e)
     End Sub
 
     Public Overridable Sub OnNetworkStatusChanged(ByVal qualityLevel As System.UInt32, ByVal bandwidth As System.Int32, ByVal rtt As System.Int32) Implements IMsTscAxEvents.OnNetworkStatusChanged
         Dim e As New IMsTscAxEvents_OnNetworkStatusChangedEvent(qualityLevel, bandwidth, rtt)
-        parent.OnOnNetworkStatusChanged(parent, e)
+        parent.OnOnNetworkStatusChangedEventHandler(parent, e)
     End Sub
 
     Public Overridable Sub OnDevicesButtonPressed() Implements IMsTscAxEvents.OnDevicesButtonPressed
         Dim e As New System.EventArgs()
-        parent.OnOnDevicesButtonPressed(parent, e)
+        parent.OnOnDevicesButtonPressedEventHandler(parent, e)
     End Sub
 
     Public Overridable Sub OnAutoReconnected() Implements IMsTscAxEvents.OnAutoReconnected
         Dim e As New System.EventArgs()
-        parent.OnOnAutoReconnected(parent, e)
+        parent.OnOnAutoReconnectedEventHandler(parent, e)
     End Sub
 
     ''' <summary>
@@ -209,7 +209,7 @@ Public Class AxMsRdpClient2aEventMulticaster
     ''' </summary>
     Public Overridable Sub OnAutoReconnecting2(ByVal disconnectReason As System.Int32, ByVal networkAvailable As System.Boolean, ByVal attemptCount As System.Int32, ByVal maxAttemptCount As System.Int32) Implements IMsTscAxEvents.OnAutoReconnecting2
         Dim e As New IMsTscAxEvents_OnAutoReconnecting2Event(disconnectReason, networkAvailable, attemptCount, maxAttemptCount)
-        parent.OnOnAutoReconnecting2(parent, e)
+        parent.OnOnAutoReconnecting2EventHandler(parent, e)
     End Sub
 
 End Class

@@ -26,6 +26,9 @@ Namespace AxMSTSCLib
 		''' Kept so that DetachSink can disconnect the sink that CreateSink attached.
 		''' </summary>
 		Private cookie As System.Windows.Forms.AxHost.ConnectionPointCookie
+		Public Sub New()
+			MyBase.New("ace575fd-1fcf-4074-9401-ebab990fa9de")
+		End Sub
 		<System.Diagnostics.CodeAnalysis.SuppressMessage("Microsoft.Globalization", "CA1303")> Public Event OnConnecting As System.EventHandler
 		<System.Diagnostics.CodeAnalysis.SuppressMessage("Microsoft.Globalization", "CA1303")> Public Event OnConnected As System.EventHandler
 		<System.Diagnostics.CodeAnalysis.SuppressMessage("Microsoft.Globalization", "CA1303")> Public Event OnLoginComplete As System.EventHandler
@@ -40,9 +43,9 @@ Namespace AxMSTSCLib
 		<System.Diagnostics.CodeAnalysis.SuppressMessage("Microsoft.Globalization", "CA1303")> Public Event OnRemoteDesktopSizeChange As IMsTscAxEvents_OnRemoteDesktopSizeChangeEventHandler
 		<System.Diagnostics.CodeAnalysis.SuppressMessage("Microsoft.Globalization", "CA1303")> Public Event OnIdleTimeoutNotification As System.EventHandler
 		<System.Diagnostics.CodeAnalysis.SuppressMessage("Microsoft.Globalization", "CA1303")> Public Event OnRequestContainerMinimize As System.EventHandler
-		<System.Diagnostics.CodeAnalysis.SuppressMessage("Microsoft.Globalization", "CA1303")> Public Event OnConfirmClose As IMsTscAxEvents_OnConfirmCloseEventHandler
-		<System.Diagnostics.CodeAnalysis.SuppressMessage("Microsoft.Globalization", "CA1303")> Public Event OnReceivedTSPublicKey As IMsTscAxEvents_OnReceivedTSPublicKeyEventHandler
-		<System.Diagnostics.CodeAnalysis.SuppressMessage("Microsoft.Globalization", "CA1303")> Public Event OnAutoReconnecting As IMsTscAxEvents_OnAutoReconnectingEventHandler
+		<System.Diagnostics.CodeAnalysis.SuppressMessage("Microsoft.Globalization", "CA1303")> Public OnConfirmCloseEvent As IMsTscAxEvents_OnConfirmCloseEventHandler
+		<System.Diagnostics.CodeAnalysis.SuppressMessage("Microsoft.Globalization", "CA1303")> Public OnReceivedTSPublicKeyEvent As IMsTscAxEvents_OnReceivedTSPublicKeyEventHandler
+		<System.Diagnostics.CodeAnalysis.SuppressMessage("Microsoft.Globalization", "CA1303")> Public OnAutoReconnectingEvent As IMsTscAxEvents_OnAutoReconnectingEventHandler
 		<System.Diagnostics.CodeAnalysis.SuppressMessage("Microsoft.Globalization", "CA1303")> Public Event OnAuthenticationWarningDisplayed As System.EventHandler
 		<System.Diagnostics.CodeAnalysis.SuppressMessage("Microsoft.Globalization", "CA1303")> Public Event OnAuthenticationWarningDismissed As System.EventHandler
 		<System.Diagnostics.CodeAnalysis.SuppressMessage("Microsoft.Globalization", "CA1303")> Public Event OnRemoteProgramResult As IMsTscAxEvents_OnRemoteProgramResultEventHandler
@@ -569,8 +572,8 @@ Namespace AxMSTSCLib
 		End Sub
 		Friend Function RaiseOnConfirmClose(ByVal e As Object, ByVal m As IMsTscAxEvents_OnConfirmCloseEvent) As Boolean
 			' Returns False when no handler is attached, because AndAlso skips the Invoke on a
-			' Nothing delegate. OnConfirmCloseEvent is the backing field that Visual Basic
-			' generates for the OnConfirmClose event. If several handlers are attached, the
+			' Nothing delegate. OnConfirmCloseEvent is the public delegate field of the handler,
+			' since VB cannot declare an event that returns a value. If several are combined, the
 			' multicast Invoke returns only the last handler's result, so earlier handlers cannot
 			' decide the answer.
 			Return OnConfirmCloseEvent IsNot Nothing AndAlso OnConfirmCloseEvent.Invoke(e, m)

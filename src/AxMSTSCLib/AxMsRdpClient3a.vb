@@ -282,16 +282,16 @@ Inherits System.Windows.Forms.AxHost
     ''' <summary>
     ''' The handler's return value is passed back through RaiseOnConfirmClose.
     ''' </summary>
-    Public Event OnConfirmClose As IMsTscAxEvents_OnConfirmCloseEventHandler
+    Public OnConfirmCloseEvent As IMsTscAxEvents_OnConfirmCloseEventHandler
     ''' <summary>
     ''' The handler's return value is passed back through RaiseOnReceivedTSPublicKey.
     ''' </summary>
-    Public Event OnReceivedTSPublicKey As IMsTscAxEvents_OnReceivedTSPublicKeyEventHandler
+    Public OnReceivedTSPublicKeyEvent As IMsTscAxEvents_OnReceivedTSPublicKeyEventHandler
     ''' <summary>
     ''' The handler's return value decides whether reconnecting continues. See
     ''' RaiseOnAutoReconnecting.
     ''' </summary>
-    Public Event OnAutoReconnecting As IMsTscAxEvents_OnAutoReconnectingEventHandler
+    Public OnAutoReconnectingEvent As IMsTscAxEvents_OnAutoReconnectingEventHandler
     Public Event OnAuthenticationWarningDisplayed As System.EventHandler
     Public Event OnAuthenticationWarningDismissed As System.EventHandler
     Public Event OnRemoteProgramResult As IMsTscAxEvents_OnRemoteProgramResultEventHandler
@@ -442,7 +442,7 @@ Inherits System.Windows.Forms.AxHost
         RaiseEvent OnRequestContainerMinimize(sender, e)
     End Sub
     Friend Function RaiseOnConfirmClose(ByVal sender As System.Object, ByVal e As IMsTscAxEvents_OnConfirmCloseEvent) As Boolean
-        ' RaiseEvent cannot return a value, so the hidden delegate field is invoked directly. With
+        ' RaiseEvent cannot return a value, so the public delegate field is invoked directly. With
         ' no handler the result is False. With several handlers only the last handler's return
         ' value is kept.
         Return OnConfirmCloseEvent IsNot Nothing AndAlso OnConfirmCloseEvent.Invoke(sender, e)

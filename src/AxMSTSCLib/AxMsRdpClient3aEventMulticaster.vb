@@ -118,31 +118,27 @@ Namespace AxMSTSCLib
 
         Public Overridable Function OnConfirmClose() As Boolean Implements IMsTscAxEvents.OnConfirmClose
             Dim e As IMsTscAxEvents_OnConfirmCloseEvent = New IMsTscAxEvents_OnConfirmCloseEvent()
-            parent.RaiseOnConfirmClose(parent, e)
-            ' The client gets whatever pfAllowClose holds after every handler has run. If no
-            ' handler sets it, the value the args were constructed with is returned. With several
-            ' handlers, the last one to assign it wins.
+            e.pfAllowClose = parent.RaiseOnConfirmClose(parent, e)
+            ' The client gets the answer the wrapper stored in pfAllowClose. With no handler it
+            ' keeps the value the args were constructed with.
             Return e.pfAllowClose
         End Function
 
 
         Public Overridable Function OnReceivedTSPublicKey(ByVal publicKey As String) As Boolean Implements IMsTscAxEvents.OnReceivedTSPublicKey
             Dim e As IMsTscAxEvents_OnReceivedTSPublicKeyEvent = New IMsTscAxEvents_OnReceivedTSPublicKeyEvent(publicKey)
-            parent.RaiseOnReceivedTSPublicKey(parent, e)
-            ' Whether logon continues is decided only by pfContinueLogon after the handlers
-            ' return. Handlers must assign it synchronously, because setting it later has no
-            ' effect on this call.
+            e.pfContinueLogon = parent.RaiseOnReceivedTSPublicKey(parent, e)
+            ' Whether logon continues is decided by the answer stored in pfContinueLogon.
             Return e.pfContinueLogon
         End Function
 
 
         Public Overridable Function OnAutoReconnecting(ByVal disconnectReason As Integer, ByVal attemptCount As Integer) As AutoReconnectContinueState Implements IMsTscAxEvents.OnAutoReconnecting
             Dim e As IMsTscAxEvents_OnAutoReconnectingEvent = New IMsTscAxEvents_OnAutoReconnectingEvent(disconnectReason, attemptCount)
-            parent.RaiseOnAutoReconnecting(parent, e)
-            ' The reconnect decision is read back from the args here. A handler that leaves
-            ' pArcsAutoReconnectContinueState untouched returns the value set when the args were
-            ' built.
-            Return e.pArcsAutoReconnectContinueState
+            e.autoReconnectContinueState = parent.RaiseOnAutoReconnecting(parent, e)
+            ' The reconnect decision is read back from the args here. With no handler it keeps
+            ' the value set when the args were built.
+            Return e.autoReconnectContinueState
         End Function
 
         Public Overridable Sub OnAuthenticationWarningDisplayed() Implements IMsTscAxEvents.OnAuthenticationWarningDisplayed

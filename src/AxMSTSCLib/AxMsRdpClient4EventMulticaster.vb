@@ -139,7 +139,7 @@ Public Class AxMsRdpClient4EventMulticaster
 		parent.RaiseOnAutoReconnecting(parent, e)
 		' The control's next reconnect step depends on this status. It is read only after every
 		' handler reached through RaiseOnAutoReconnecting has had the chance to set it.
-		Return e.pArcContinueStatus
+		Return e.autoReconnectContinueState
 	End Function
 	
 	

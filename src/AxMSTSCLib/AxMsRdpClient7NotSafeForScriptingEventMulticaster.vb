@@ -88,23 +88,23 @@ Public Class AxMsRdpClient7NotSafeForScriptingEventMulticaster
     Public Overridable Function OnConfirmClose() As Boolean Implements MSTSCLib.IMsTscAxEvents.OnConfirmClose
     	Dim e As AxMSTSCLib.IMsTscAxEvents_OnConfirmCloseEvent = New AxMSTSCLib.IMsTscAxEvents_OnConfirmCloseEvent()
     	parent.RaiseOnConfirmClose(parent, e)
-    	' The client gets whatever fAllowClose holds after every handler has run. If no handler is
+    	' The client gets the answer the wrapper stored in pfAllowClose. If no handler is
     	' attached, it gets the value the event object started with.
-    	return e.fAllowClose
+    	return e.pfAllowClose
     End Function
     Public Overridable Function OnReceivedTSPublicKey(ByVal publicKey As String) As Boolean Implements MSTSCLib.IMsTscAxEvents.OnReceivedTSPublicKey
     	Dim e As AxMSTSCLib.IMsTscAxEvents_OnReceivedTSPublicKeyEvent = New AxMSTSCLib.IMsTscAxEvents_OnReceivedTSPublicKeyEvent(publicKey)
     	parent.RaiseOnReceivedTSPublicKey(parent, e)
-    	' fContinueLogon is read only after RaiseOnReceivedTSPublicKey returns, so the last
-    	' handler to set it decides whether the logon goes on.
-    	return e.fContinueLogon
+    	' pfContinueLogon is read only after RaiseOnReceivedTSPublicKey has stored the handler's
+    	' answer in it, and that answer decides whether the logon goes on.
+    	return e.pfContinueLogon
     End Function
     Public Overridable Function OnAutoReconnecting(ByVal disconnectReason As Integer, ByVal attemptCount As Integer) As MSTSCLib.AutoReconnectContinueState Implements MSTSCLib.IMsTscAxEvents.OnAutoReconnecting
     	Dim e As AxMSTSCLib.IMsTscAxEvents_OnAutoReconnectingEvent = New AxMSTSCLib.IMsTscAxEvents_OnAutoReconnectingEvent(disconnectReason, attemptCount)
     	parent.RaiseOnAutoReconnecting(parent, e)
-    	' The continue state handed back to the client is whatever arcContinueStatus holds once
-    	' the handlers return.
-    	return e.arcContinueStatus
+    	' The continue state handed back to the client is whatever autoReconnectContinueState
+    	' holds once the handlers return.
+    	return e.autoReconnectContinueState
     End Function
     Public Overridable Sub OnAuthenticationWarningDisplayed() Implements MSTSCLib.IMsTscAxEvents.OnAuthenticationWarningDisplayed
     	Dim e As EventArgs = New EventArgs

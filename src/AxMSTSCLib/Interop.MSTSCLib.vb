@@ -54,14 +54,15 @@ Public Class IMsTscAxEvents_OnRemoteDesktopSizeChangeEvent
 End Class 
 
 ''' <summary>
-''' This class has no fields. The close decision travels back through the return value of
-''' RaiseOnOnConfirmClose, not through this object.
+''' The close decision travels back through the return value of RaiseOnOnConfirmClose; only the
+''' AxMsRdpClient4NotSafeForScripting sink reads it back from pfAllowClose instead.
 ''' </summary>
 Public Class IMsTscAxEvents_OnConfirmCloseEvent
 
 	Public Sub New()
 		MyBase.NEW()
 	End Sub
+	Public pfAllowClose As Boolean
 End Class 
 
 Public Class IMsTscAxEvents_OnReceivedTSPublicKeyEvent
@@ -71,6 +72,7 @@ Public Class IMsTscAxEvents_OnReceivedTSPublicKeyEvent
 		Me.publicKey = publicKey
 	End Sub
 	Public publicKey As String
+	Public pfContinueLogon As Boolean
 End Class 
 
 Public Class IMsTscAxEvents_OnAutoReconnectingEvent
@@ -82,6 +84,7 @@ Public Class IMsTscAxEvents_OnAutoReconnectingEvent
 	End Sub
 	Public disconnectReason As Integer
 	Public attemptCount As Integer
+	Public autoReconnectContinueState As MSTSCLib.AutoReconnectContinueState
 End Class 
 
 Public Class IMsTscAxEvents_OnRemoteProgramResultEvent
@@ -204,6 +207,29 @@ Public Class IMsTscAxEvents_OnAutoReconnecting2Event
 	Public attemptCount As Integer
 	Public maxAttemptCount As Integer
 End Class 
+
+''' <summary>
+''' The handler types of the wrappers' events. The three that are functions hand the handler's answer
+''' back to the control through the multicaster.
+''' </summary>
+Public Delegate Sub IMsTscAxEvents_OnDisconnectedEventHandler(ByVal sender As Object, ByVal e As IMsTscAxEvents_OnDisconnectedEvent)
+Public Delegate Sub IMsTscAxEvents_OnChannelReceivedDataEventHandler(ByVal sender As Object, ByVal e As IMsTscAxEvents_OnChannelReceivedDataEvent)
+Public Delegate Sub IMsTscAxEvents_OnFatalErrorEventHandler(ByVal sender As Object, ByVal e As IMsTscAxEvents_OnFatalErrorEvent)
+Public Delegate Sub IMsTscAxEvents_OnWarningEventHandler(ByVal sender As Object, ByVal e As IMsTscAxEvents_OnWarningEvent)
+Public Delegate Sub IMsTscAxEvents_OnRemoteDesktopSizeChangeEventHandler(ByVal sender As Object, ByVal e As IMsTscAxEvents_OnRemoteDesktopSizeChangeEvent)
+Public Delegate Function IMsTscAxEvents_OnConfirmCloseEventHandler(ByVal sender As Object, ByVal e As IMsTscAxEvents_OnConfirmCloseEvent) As Boolean
+Public Delegate Function IMsTscAxEvents_OnReceivedTSPublicKeyEventHandler(ByVal sender As Object, ByVal e As IMsTscAxEvents_OnReceivedTSPublicKeyEvent) As Boolean
+Public Delegate Function IMsTscAxEvents_OnAutoReconnectingEventHandler(ByVal sender As Object, ByVal e As IMsTscAxEvents_OnAutoReconnectingEvent) As MSTSCLib.AutoReconnectContinueState
+Public Delegate Sub IMsTscAxEvents_OnRemoteProgramResultEventHandler(ByVal sender As Object, ByVal e As IMsTscAxEvents_OnRemoteProgramResultEvent)
+Public Delegate Sub IMsTscAxEvents_OnRemoteProgramDisplayedEventHandler(ByVal sender As Object, ByVal e As IMsTscAxEvents_OnRemoteProgramDisplayedEvent)
+Public Delegate Sub IMsTscAxEvents_OnRemoteWindowDisplayedEventHandler(ByVal sender As Object, ByVal e As IMsTscAxEvents_OnRemoteWindowDisplayedEvent)
+Public Delegate Sub IMsTscAxEvents_OnLogonErrorEventHandler(ByVal sender As Object, ByVal e As IMsTscAxEvents_OnLogonErrorEvent)
+Public Delegate Sub IMsTscAxEvents_OnFocusReleasedEventHandler(ByVal sender As Object, ByVal e As IMsTscAxEvents_OnFocusReleasedEvent)
+Public Delegate Sub IMsTscAxEvents_OnUserNameAcquiredEventHandler(ByVal sender As Object, ByVal e As IMsTscAxEvents_OnUserNameAcquiredEvent)
+Public Delegate Sub IMsTscAxEvents_OnMouseInputModeChangedEventHandler(ByVal sender As Object, ByVal e As IMsTscAxEvents_OnMouseInputModeChangedEvent)
+Public Delegate Sub IMsTscAxEvents_OnServiceMessageReceivedEventHandler(ByVal sender As Object, ByVal e As IMsTscAxEvents_OnServiceMessageReceivedEvent)
+Public Delegate Sub IMsTscAxEvents_OnNetworkStatusChangedEventHandler(ByVal sender As Object, ByVal e As IMsTscAxEvents_OnNetworkStatusChangedEvent)
+Public Delegate Sub IMsTscAxEvents_OnAutoReconnecting2EventHandler(ByVal sender As Object, ByVal e As IMsTscAxEvents_OnAutoReconnecting2Event)
 
 ''' <summary>
 ''' With ClassInterfaceType.None, no class interface is generated for COM. The control reaches this

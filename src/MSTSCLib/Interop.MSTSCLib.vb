@@ -75,6 +75,24 @@ End Interface
 ''' </summary>
 <System.Runtime.InteropServices.ComImport(), System.Runtime.InteropServices.TypeLibType(CType(&H1040, System.Int16)), System.Runtime.InteropServices.Guid("8C11EFAE-92C3-11D1-BC1E-00C04FA31489")> Public Interface IMsTscAx
 	Inherits IMsTscAx_Redist
+	<System.Runtime.InteropServices.DispId(1)> Property Server() As <System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.BStr)> String
+	<System.Runtime.InteropServices.DispId(2)> Property Domain() As <System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.BStr)> String
+	<System.Runtime.InteropServices.DispId(3)> Property UserName() As <System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.BStr)> String
+	<System.Runtime.InteropServices.DispId(4)> Property DisconnectedText() As <System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.BStr)> String
+	<System.Runtime.InteropServices.DispId(5)> Property ConnectingText() As <System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.BStr)> String
+	<System.Runtime.InteropServices.DispId(6)> ReadOnly Property Connected() As Short
+	<System.Runtime.InteropServices.DispId(12)> Property DesktopWidth() As Integer
+	<System.Runtime.InteropServices.DispId(13)> Property DesktopHeight() As Integer
+	<System.Runtime.InteropServices.DispId(16)> Property StartConnected() As Integer
+	<System.Runtime.InteropServices.DispId(17)> ReadOnly Property HorizontalScrollBarVisible() As Integer
+	<System.Runtime.InteropServices.DispId(18)> ReadOnly Property VerticalScrollBarVisible() As Integer
+	<System.Runtime.InteropServices.DispId(19)> WriteOnly Property FullScreenTitle() As <System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.BStr)> String
+	<System.Runtime.InteropServices.DispId(20)> ReadOnly Property CipherStrength() As Integer
+	<System.Runtime.InteropServices.DispId(21)> ReadOnly Property Version() As <System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.BStr)> String
+	<System.Runtime.InteropServices.DispId(22)> ReadOnly Property SecuredSettingsEnabled() As Integer
+	<System.Runtime.InteropServices.DispId(97)> ReadOnly Property SecuredSettings() As IMsTscSecuredSettings
+	<System.Runtime.InteropServices.DispId(98)> ReadOnly Property AdvancedSettings() As IMsTscAdvancedSettings
+	<System.Runtime.InteropServices.DispId(99)> ReadOnly Property Debugger() As IMsTscDebug
 	<System.Runtime.InteropServices.DispId(30)> Sub Connect()
 	<System.Runtime.InteropServices.DispId(31)> Sub Disconnect()
 	<System.Runtime.InteropServices.DispId(33)> Sub CreateVirtualChannels(<System.Runtime.InteropServices.In(), System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.BStr)> ByVal newVal As String)
