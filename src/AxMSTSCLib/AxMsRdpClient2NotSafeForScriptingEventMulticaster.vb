@@ -87,7 +87,7 @@ Public Class AxMsRdpClient2NotSafeForScriptingEventMulticaster
 		Call parent.RaiseOnRequestContainerMinimize(parent, e14)
 	End Sub
 	''' <summary>
-	''' The client waits for this result. Whatever parent.OnConfirmClose returns is handed back
+	''' The client waits for this result. Whatever parent.RaiseOnConfirmClose returns is handed back
 	''' unchanged as the close decision, so the parent method must return a value even when no form
 	''' handles the event.
 	''' </summary>
@@ -97,7 +97,7 @@ Public Class AxMsRdpClient2NotSafeForScriptingEventMulticaster
 		OnConfirmClose = m
 	End Function
 	''' <summary>
-	''' The Boolean that parent.OnReceivedTSPublicKey returns goes straight back to the client as
+	''' The Boolean that parent.RaiseOnReceivedTSPublicKey returns goes straight back to the client as
 	''' its answer about the server public key. It is not changed or checked here.
 	''' </summary>
 	Public Overridable Function OnReceivedTSPublicKey(ByVal publicKey As String) As Boolean Implements MSTSCLib.IMsTscAxEvents.OnReceivedTSPublicKey
