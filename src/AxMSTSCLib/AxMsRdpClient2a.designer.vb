@@ -8,244 +8,244 @@ Partial Public Class AxMsRdpClient2a
     <System.Runtime.InteropServices.DispIdAttribute(1), System.ComponentModel.DesignerSerializationVisibilityAttribute(System.ComponentModel.DesignerSerializationVisibility.Hidden)> _
     Public Overridable Property Server() As String
         Get
-            If (Me.ouxCTR3p8 Is Nothing) Then Throw New System.Windows.Forms.AxHost.InvalidActiveXStateException("Server", System.Windows.Forms.AxHost.ActiveXInvokeKind.PropertyGet)
-            Return ouxCTR3p8.Server
+            If (Me.ocx Is Nothing) Then Throw New System.Windows.Forms.AxHost.InvalidActiveXStateException("Server", System.Windows.Forms.AxHost.ActiveXInvokeKind.PropertyGet)
+            Return ocx.Server
         End Get
         Set(ByVal value As String)
-            If (Me.ouxCTR3p8 Is Nothing) Then Throw New System.Windows.Forms.AxHost.InvalidActiveXStateException("Server", System.Windows.Forms.AxHost.ActiveXInvokeKind.PropertySet)
-            ouxCTR3p8.Server = value
+            If (Me.ocx Is Nothing) Then Throw New System.Windows.Forms.AxHost.InvalidActiveXStateException("Server", System.Windows.Forms.AxHost.ActiveXInvokeKind.PropertySet)
+            ocx.Server = value
         End Set
     End Property
 
     <System.Runtime.InteropServices.DispIdAttribute(2), System.ComponentModel.DesignerSerializationVisibilityAttribute(System.ComponentModel.DesignerSerializationVisibility.Hidden)> _
     Public Overridable Property Domain() As String
         Get
-            If (Me.ouxCTR3p8 Is Nothing) Then Throw New System.Windows.Forms.AxHost.InvalidActiveXStateException("Domain", System.Windows.Forms.AxHost.ActiveXInvokeKind.PropertyGet)
-            Return ouxCTR3p8.Domain
+            If (Me.ocx Is Nothing) Then Throw New System.Windows.Forms.AxHost.InvalidActiveXStateException("Domain", System.Windows.Forms.AxHost.ActiveXInvokeKind.PropertyGet)
+            Return ocx.Domain
         End Get
         Set(ByVal value As String)
-            If (Me.ouxCTR3p8 Is Nothing) Then Throw New System.Windows.Forms.AxHost.InvalidActiveXStateException("Domain", System.Windows.Forms.AxHost.ActiveXInvokeKind.PropertySet)
-            ouxCTR3p8.Domain = value
+            If (Me.ocx Is Nothing) Then Throw New System.Windows.Forms.AxHost.InvalidActiveXStateException("Domain", System.Windows.Forms.AxHost.ActiveXInvokeKind.PropertySet)
+            ocx.Domain = value
         End Set
     End Property
 
     <System.Runtime.InteropServices.DispIdAttribute(3), System.ComponentModel.DesignerSerializationVisibilityAttribute(System.ComponentModel.DesignerSerializationVisibility.Hidden)> _
     Public Overridable Property UserName() As String
         Get
-            If (Me.ouxCTR3p8 Is Nothing) Then Throw New System.Windows.Forms.AxHost.InvalidActiveXStateException("UserName", System.Windows.Forms.AxHost.ActiveXInvokeKind.PropertyGet)
-            Return ouxCTR3p8.UserName
+            If (Me.ocx Is Nothing) Then Throw New System.Windows.Forms.AxHost.InvalidActiveXStateException("UserName", System.Windows.Forms.AxHost.ActiveXInvokeKind.PropertyGet)
+            Return ocx.UserName
         End Get
         Set(ByVal value As String)
-            If (Me.ouxCTR3p8 Is Nothing) Then Throw New System.Windows.Forms.AxHost.InvalidActiveXStateException("UserName", System.Windows.Forms.AxHost.ActiveXInvokeKind.PropertySet)
-            ouxCTR3p8.UserName = value
+            If (Me.ocx Is Nothing) Then Throw New System.Windows.Forms.AxHost.InvalidActiveXStateException("UserName", System.Windows.Forms.AxHost.ActiveXInvokeKind.PropertySet)
+            ocx.UserName = value
         End Set
     End Property
 
     <System.Runtime.InteropServices.DispIdAttribute(4), System.ComponentModel.DesignerSerializationVisibilityAttribute(System.ComponentModel.DesignerSerializationVisibility.Hidden)> _
     Public Overridable Property DisconnectedText() As String
         Get
-            If (Me.ouxCTR3p8 Is Nothing) Then Throw New System.Windows.Forms.AxHost.InvalidActiveXStateException("DisconnectedText", System.Windows.Forms.AxHost.ActiveXInvokeKind.PropertyGet)
-            Return ouxCTR3p8.DisconnectedText
+            If (Me.ocx Is Nothing) Then Throw New System.Windows.Forms.AxHost.InvalidActiveXStateException("DisconnectedText", System.Windows.Forms.AxHost.ActiveXInvokeKind.PropertyGet)
+            Return ocx.DisconnectedText
         End Get
         Set(ByVal value As String)
-            If (Me.ouxCTR3p8 Is Nothing) Then Throw New System.Windows.Forms.AxHost.InvalidActiveXStateException("DisconnectedText", System.Windows.Forms.AxHost.ActiveXInvokeKind.PropertySet)
-            ouxCTR3p8.DisconnectedText = value
+            If (Me.ocx Is Nothing) Then Throw New System.Windows.Forms.AxHost.InvalidActiveXStateException("DisconnectedText", System.Windows.Forms.AxHost.ActiveXInvokeKind.PropertySet)
+            ocx.DisconnectedText = value
         End Set
     End Property
 
     <System.Runtime.InteropServices.DispIdAttribute(5), System.ComponentModel.DesignerSerializationVisibilityAttribute(System.ComponentModel.DesignerSerializationVisibility.Hidden)> _
     Public Overridable Property ConnectingText() As String
         Get
-            If (Me.ouxCTR3p8 Is Nothing) Then Throw New System.Windows.Forms.AxHost.InvalidActiveXStateException("ConnectingText", System.Windows.Forms.AxHost.ActiveXInvokeKind.PropertyGet)
-            Return ouxCTR3p8.ConnectingText
+            If (Me.ocx Is Nothing) Then Throw New System.Windows.Forms.AxHost.InvalidActiveXStateException("ConnectingText", System.Windows.Forms.AxHost.ActiveXInvokeKind.PropertyGet)
+            Return ocx.ConnectingText
         End Get
         Set(ByVal value As String)
-            If (Me.ouxCTR3p8 Is Nothing) Then Throw New System.Windows.Forms.AxHost.InvalidActiveXStateException("ConnectingText", System.Windows.Forms.AxHost.ActiveXInvokeKind.PropertySet)
-            ouxCTR3p8.ConnectingText = value
+            If (Me.ocx Is Nothing) Then Throw New System.Windows.Forms.AxHost.InvalidActiveXStateException("ConnectingText", System.Windows.Forms.AxHost.ActiveXInvokeKind.PropertySet)
+            ocx.ConnectingText = value
         End Set
     End Property
 
     <System.Runtime.InteropServices.DispIdAttribute(6), System.ComponentModel.DesignerSerializationVisibilityAttribute(System.ComponentModel.DesignerSerializationVisibility.Hidden)> _
     Public Overridable ReadOnly Property Connected() As Short
         Get
-            If (Me.ouxCTR3p8 Is Nothing) Then Throw New System.Windows.Forms.AxHost.InvalidActiveXStateException("Connected", System.Windows.Forms.AxHost.ActiveXInvokeKind.PropertyGet)
-            Return ouxCTR3p8.Connected
+            If (Me.ocx Is Nothing) Then Throw New System.Windows.Forms.AxHost.InvalidActiveXStateException("Connected", System.Windows.Forms.AxHost.ActiveXInvokeKind.PropertyGet)
+            Return ocx.Connected
         End Get
     End Property
 
     <System.Runtime.InteropServices.DispIdAttribute(12), System.ComponentModel.DesignerSerializationVisibilityAttribute(System.ComponentModel.DesignerSerializationVisibility.Hidden)> _
     Public Overridable Property DesktopWidth() As Integer
         Get
-            If (Me.ouxCTR3p8 Is Nothing) Then Throw New System.Windows.Forms.AxHost.InvalidActiveXStateException("DesktopWidth", System.Windows.Forms.AxHost.ActiveXInvokeKind.PropertyGet)
-            Return ouxCTR3p8.DesktopWidth
+            If (Me.ocx Is Nothing) Then Throw New System.Windows.Forms.AxHost.InvalidActiveXStateException("DesktopWidth", System.Windows.Forms.AxHost.ActiveXInvokeKind.PropertyGet)
+            Return ocx.DesktopWidth
         End Get
         Set(ByVal value As Integer)
-            If (Me.ouxCTR3p8 Is Nothing) Then Throw New System.Windows.Forms.AxHost.InvalidActiveXStateException("DesktopWidth", System.Windows.Forms.AxHost.ActiveXInvokeKind.PropertySet)
-            ouxCTR3p8.DesktopWidth = value
+            If (Me.ocx Is Nothing) Then Throw New System.Windows.Forms.AxHost.InvalidActiveXStateException("DesktopWidth", System.Windows.Forms.AxHost.ActiveXInvokeKind.PropertySet)
+            ocx.DesktopWidth = value
         End Set
     End Property
 
     <System.Runtime.InteropServices.DispIdAttribute(13), System.ComponentModel.DesignerSerializationVisibilityAttribute(System.ComponentModel.DesignerSerializationVisibility.Hidden)> _
     Public Overridable Property DesktopHeight() As Integer
         Get
-            If (Me.ouxCTR3p8 Is Nothing) Then Throw New System.Windows.Forms.AxHost.InvalidActiveXStateException("DesktopHeight", System.Windows.Forms.AxHost.ActiveXInvokeKind.PropertyGet)
-            Return ouxCTR3p8.DesktopHeight
+            If (Me.ocx Is Nothing) Then Throw New System.Windows.Forms.AxHost.InvalidActiveXStateException("DesktopHeight", System.Windows.Forms.AxHost.ActiveXInvokeKind.PropertyGet)
+            Return ocx.DesktopHeight
         End Get
         Set(ByVal value As Integer)
-            If (Me.ouxCTR3p8 Is Nothing) Then Throw New System.Windows.Forms.AxHost.InvalidActiveXStateException("DesktopHeight", System.Windows.Forms.AxHost.ActiveXInvokeKind.PropertySet)
-            ouxCTR3p8.DesktopHeight = value
+            If (Me.ocx Is Nothing) Then Throw New System.Windows.Forms.AxHost.InvalidActiveXStateException("DesktopHeight", System.Windows.Forms.AxHost.ActiveXInvokeKind.PropertySet)
+            ocx.DesktopHeight = value
         End Set
     End Property
 
     <System.Runtime.InteropServices.DispIdAttribute(16), System.ComponentModel.DesignerSerializationVisibilityAttribute(System.ComponentModel.DesignerSerializationVisibility.Hidden)> _
     Public Overridable Property StartConnected() As Integer
         Get
-            If (Me.ouxCTR3p8 Is Nothing) Then Throw New System.Windows.Forms.AxHost.InvalidActiveXStateException("StartConnected", System.Windows.Forms.AxHost.ActiveXInvokeKind.PropertyGet)
-            Return ouxCTR3p8.StartConnected
+            If (Me.ocx Is Nothing) Then Throw New System.Windows.Forms.AxHost.InvalidActiveXStateException("StartConnected", System.Windows.Forms.AxHost.ActiveXInvokeKind.PropertyGet)
+            Return ocx.StartConnected
         End Get
         Set(ByVal value As Integer)
-            If (Me.ouxCTR3p8 Is Nothing) Then Throw New System.Windows.Forms.AxHost.InvalidActiveXStateException("StartConnected", System.Windows.Forms.AxHost.ActiveXInvokeKind.PropertySet)
-            ouxCTR3p8.StartConnected = value
+            If (Me.ocx Is Nothing) Then Throw New System.Windows.Forms.AxHost.InvalidActiveXStateException("StartConnected", System.Windows.Forms.AxHost.ActiveXInvokeKind.PropertySet)
+            ocx.StartConnected = value
         End Set
     End Property
 
     <System.Runtime.InteropServices.DispIdAttribute(17), System.ComponentModel.DesignerSerializationVisibilityAttribute(System.ComponentModel.DesignerSerializationVisibility.Hidden)> _
     Public Overridable ReadOnly Property HorizontalScrollBarVisible() As Integer
         Get
-            If (Me.ouxCTR3p8 Is Nothing) Then Throw New System.Windows.Forms.AxHost.InvalidActiveXStateException("HorizontalScrollBarVisible", System.Windows.Forms.AxHost.ActiveXInvokeKind.PropertyGet)
-            Return ouxCTR3p8.HorizontalScrollBarVisible
+            If (Me.ocx Is Nothing) Then Throw New System.Windows.Forms.AxHost.InvalidActiveXStateException("HorizontalScrollBarVisible", System.Windows.Forms.AxHost.ActiveXInvokeKind.PropertyGet)
+            Return ocx.HorizontalScrollBarVisible
         End Get
     End Property
 
     <System.Runtime.InteropServices.DispIdAttribute(18), System.ComponentModel.DesignerSerializationVisibilityAttribute(System.ComponentModel.DesignerSerializationVisibility.Hidden)> _
     Public Overridable ReadOnly Property VerticalScrollBarVisible() As Integer
         Get
-            If (Me.ouxCTR3p8 Is Nothing) Then Throw New System.Windows.Forms.AxHost.InvalidActiveXStateException("VerticalScrollBarVisible", System.Windows.Forms.AxHost.ActiveXInvokeKind.PropertyGet)
-            Return ouxCTR3p8.VerticalScrollBarVisible
+            If (Me.ocx Is Nothing) Then Throw New System.Windows.Forms.AxHost.InvalidActiveXStateException("VerticalScrollBarVisible", System.Windows.Forms.AxHost.ActiveXInvokeKind.PropertyGet)
+            Return ocx.VerticalScrollBarVisible
         End Get
     End Property
 
     <System.Runtime.InteropServices.DispIdAttribute(19), System.ComponentModel.Browsable(False), System.ComponentModel.DesignerSerializationVisibilityAttribute(System.ComponentModel.DesignerSerializationVisibility.Hidden)> _
     Public Overridable WriteOnly Property FullScreenTitle() As String
         Set(ByVal Val As String)
-            If (Me.ouxCTR3p8 Is Nothing) Then Throw New System.Windows.Forms.AxHost.InvalidActiveXStateException("FullScreenTitle", System.Windows.Forms.AxHost.ActiveXInvokeKind.PropertySet)
-            ouxCTR3p8.FullScreenTitle = Val
+            If (Me.ocx Is Nothing) Then Throw New System.Windows.Forms.AxHost.InvalidActiveXStateException("FullScreenTitle", System.Windows.Forms.AxHost.ActiveXInvokeKind.PropertySet)
+            ocx.FullScreenTitle = Val
         End Set
     End Property
 
     <System.Runtime.InteropServices.DispIdAttribute(20), System.ComponentModel.DesignerSerializationVisibilityAttribute(System.ComponentModel.DesignerSerializationVisibility.Hidden)> _
     Public Overridable ReadOnly Property CipherStrength() As Integer
         Get
-            If (Me.ouxCTR3p8 Is Nothing) Then Throw New System.Windows.Forms.AxHost.InvalidActiveXStateException("CipherStrength", System.Windows.Forms.AxHost.ActiveXInvokeKind.PropertyGet)
-            Return ouxCTR3p8.CipherStrength
+            If (Me.ocx Is Nothing) Then Throw New System.Windows.Forms.AxHost.InvalidActiveXStateException("CipherStrength", System.Windows.Forms.AxHost.ActiveXInvokeKind.PropertyGet)
+            Return ocx.CipherStrength
         End Get
     End Property
 
     <System.Runtime.InteropServices.DispIdAttribute(21), System.ComponentModel.DesignerSerializationVisibilityAttribute(System.ComponentModel.DesignerSerializationVisibility.Hidden)> _
     Public Overridable ReadOnly Property Version() As String
         Get
-            If (Me.ouxCTR3p8 Is Nothing) Then Throw New System.Windows.Forms.AxHost.InvalidActiveXStateException("Version", System.Windows.Forms.AxHost.ActiveXInvokeKind.PropertyGet)
-            Return ouxCTR3p8.Version
+            If (Me.ocx Is Nothing) Then Throw New System.Windows.Forms.AxHost.InvalidActiveXStateException("Version", System.Windows.Forms.AxHost.ActiveXInvokeKind.PropertyGet)
+            Return ocx.Version
         End Get
     End Property
 
     <System.Runtime.InteropServices.DispIdAttribute(22), System.ComponentModel.DesignerSerializationVisibilityAttribute(System.ComponentModel.DesignerSerializationVisibility.Hidden)> _
     Public Overridable ReadOnly Property SecuredSettingsEnabled() As Integer
         Get
-            If (Me.ouxCTR3p8 Is Nothing) Then Throw New System.Windows.Forms.AxHost.InvalidActiveXStateException("SecuredSettingsEnabled", System.Windows.Forms.AxHost.ActiveXInvokeKind.PropertyGet)
-            Return ouxCTR3p8.SecuredSettingsEnabled
+            If (Me.ocx Is Nothing) Then Throw New System.Windows.Forms.AxHost.InvalidActiveXStateException("SecuredSettingsEnabled", System.Windows.Forms.AxHost.ActiveXInvokeKind.PropertyGet)
+            Return ocx.SecuredSettingsEnabled
         End Get
     End Property
 
     <System.Runtime.InteropServices.DispIdAttribute(97), System.ComponentModel.Browsable(False), System.ComponentModel.DesignerSerializationVisibilityAttribute(System.ComponentModel.DesignerSerializationVisibility.Hidden)> _
     Public Overridable ReadOnly Property SecuredSettings() As MSTSCLib.IMsTscSecuredSettings
         Get
-            If (Me.ouxCTR3p8 Is Nothing) Then Throw New System.Windows.Forms.AxHost.InvalidActiveXStateException("SecuredSettings", System.Windows.Forms.AxHost.ActiveXInvokeKind.PropertyGet)
-            Return ouxCTR3p8.SecuredSettings
+            If (Me.ocx Is Nothing) Then Throw New System.Windows.Forms.AxHost.InvalidActiveXStateException("SecuredSettings", System.Windows.Forms.AxHost.ActiveXInvokeKind.PropertyGet)
+            Return ocx.SecuredSettings
         End Get
     End Property
 
     <System.Runtime.InteropServices.DispIdAttribute(98), System.ComponentModel.Browsable(False), System.ComponentModel.DesignerSerializationVisibilityAttribute(System.ComponentModel.DesignerSerializationVisibility.Hidden)> _
     Public Overridable ReadOnly Property AdvancedSettings() As MSTSCLib.IMsTscAdvancedSettings
         Get
-            If (Me.ouxCTR3p8 Is Nothing) Then Throw New System.Windows.Forms.AxHost.InvalidActiveXStateException("AdvancedSettings", System.Windows.Forms.AxHost.ActiveXInvokeKind.PropertyGet)
-            Return ouxCTR3p8.AdvancedSettings
+            If (Me.ocx Is Nothing) Then Throw New System.Windows.Forms.AxHost.InvalidActiveXStateException("AdvancedSettings", System.Windows.Forms.AxHost.ActiveXInvokeKind.PropertyGet)
+            Return ocx.AdvancedSettings
         End Get
     End Property
 
     <System.Runtime.InteropServices.DispIdAttribute(99), System.ComponentModel.Browsable(False), System.ComponentModel.DesignerSerializationVisibilityAttribute(System.ComponentModel.DesignerSerializationVisibility.Hidden)> _
     Public Overridable ReadOnly Property Debugger() As MSTSCLib.IMsTscDebug
         Get
-            If (Me.ouxCTR3p8 Is Nothing) Then Throw New System.Windows.Forms.AxHost.InvalidActiveXStateException("Debugger", System.Windows.Forms.AxHost.ActiveXInvokeKind.PropertyGet)
-            Return ouxCTR3p8.Debugger
+            If (Me.ocx Is Nothing) Then Throw New System.Windows.Forms.AxHost.InvalidActiveXStateException("Debugger", System.Windows.Forms.AxHost.ActiveXInvokeKind.PropertyGet)
+            Return ocx.Debugger
         End Get
     End Property
 
     <System.Runtime.InteropServices.DispIdAttribute(100), System.ComponentModel.DesignerSerializationVisibilityAttribute(System.ComponentModel.DesignerSerializationVisibility.Hidden)> _
     Public Overridable Property ColorDepth() As Integer
         Get
-            If (Me.ouxCTR3p8 Is Nothing) Then Throw New System.Windows.Forms.AxHost.InvalidActiveXStateException("ColorDepth", System.Windows.Forms.AxHost.ActiveXInvokeKind.PropertyGet)
-            Return ouxCTR3p8.ColorDepth
+            If (Me.ocx Is Nothing) Then Throw New System.Windows.Forms.AxHost.InvalidActiveXStateException("ColorDepth", System.Windows.Forms.AxHost.ActiveXInvokeKind.PropertyGet)
+            Return ocx.ColorDepth
         End Get
         Set(ByVal value As Integer)
-            If (Me.ouxCTR3p8 Is Nothing) Then Throw New System.Windows.Forms.AxHost.InvalidActiveXStateException("ColorDepth", System.Windows.Forms.AxHost.ActiveXInvokeKind.PropertySet)
-            ouxCTR3p8.ColorDepth = value
+            If (Me.ocx Is Nothing) Then Throw New System.Windows.Forms.AxHost.InvalidActiveXStateException("ColorDepth", System.Windows.Forms.AxHost.ActiveXInvokeKind.PropertySet)
+            ocx.ColorDepth = value
         End Set
     End Property
 
     <System.Runtime.InteropServices.DispIdAttribute(101), System.ComponentModel.Browsable(False), System.ComponentModel.DesignerSerializationVisibilityAttribute(System.ComponentModel.DesignerSerializationVisibility.Hidden)> _
     Public Overridable ReadOnly Property AdvancedSettings2() As MSTSCLib.IMsRdpClientAdvancedSettings
         Get
-            If (Me.ouxCTR3p8 Is Nothing) Then Throw New System.Windows.Forms.AxHost.InvalidActiveXStateException("AdvancedSettings2", System.Windows.Forms.AxHost.ActiveXInvokeKind.PropertyGet)
-            Return ouxCTR3p8.AdvancedSettings2
+            If (Me.ocx Is Nothing) Then Throw New System.Windows.Forms.AxHost.InvalidActiveXStateException("AdvancedSettings2", System.Windows.Forms.AxHost.ActiveXInvokeKind.PropertyGet)
+            Return ocx.AdvancedSettings2
         End Get
     End Property
 
     <System.Runtime.InteropServices.DispIdAttribute(102), System.ComponentModel.Browsable(False), System.ComponentModel.DesignerSerializationVisibilityAttribute(System.ComponentModel.DesignerSerializationVisibility.Hidden)> _
     Public Overridable ReadOnly Property SecuredSettings2() As MSTSCLib.IMsRdpClientSecuredSettings
         Get
-            If (Me.ouxCTR3p8 Is Nothing) Then Throw New System.Windows.Forms.AxHost.InvalidActiveXStateException("SecuredSettings2", System.Windows.Forms.AxHost.ActiveXInvokeKind.PropertyGet)
-            Return ouxCTR3p8.SecuredSettings2
+            If (Me.ocx Is Nothing) Then Throw New System.Windows.Forms.AxHost.InvalidActiveXStateException("SecuredSettings2", System.Windows.Forms.AxHost.ActiveXInvokeKind.PropertyGet)
+            Return ocx.SecuredSettings2
         End Get
     End Property
 
     <System.Runtime.InteropServices.DispIdAttribute(103), System.ComponentModel.DesignerSerializationVisibilityAttribute(System.ComponentModel.DesignerSerializationVisibility.Hidden)> _
     Public Overridable ReadOnly Property ExtendedDisconnectReason() As MSTSCLib.ExtendedDisconnectReasonCode
         Get
-            If (Me.ouxCTR3p8 Is Nothing) Then Throw New System.Windows.Forms.AxHost.InvalidActiveXStateException("ExtendedDisconnectReason", System.Windows.Forms.AxHost.ActiveXInvokeKind.PropertyGet)
-            Return ouxCTR3p8.ExtendedDisconnectReason
+            If (Me.ocx Is Nothing) Then Throw New System.Windows.Forms.AxHost.InvalidActiveXStateException("ExtendedDisconnectReason", System.Windows.Forms.AxHost.ActiveXInvokeKind.PropertyGet)
+            Return ocx.ExtendedDisconnectReason
         End Get
     End Property
 
     <System.Runtime.InteropServices.DispIdAttribute(104), System.ComponentModel.DesignerSerializationVisibilityAttribute(System.ComponentModel.DesignerSerializationVisibility.Hidden)> _
     Public Overridable Property FullScreen() As Boolean
         Get
-            If (Me.ouxCTR3p8 Is Nothing) Then Throw New System.Windows.Forms.AxHost.InvalidActiveXStateException("FullScreen", System.Windows.Forms.AxHost.ActiveXInvokeKind.PropertyGet)
-            Return ouxCTR3p8.FullScreen
+            If (Me.ocx Is Nothing) Then Throw New System.Windows.Forms.AxHost.InvalidActiveXStateException("FullScreen", System.Windows.Forms.AxHost.ActiveXInvokeKind.PropertyGet)
+            Return ocx.FullScreen
         End Get
         Set(ByVal value As Boolean)
-            If (Me.ouxCTR3p8 Is Nothing) Then Throw New System.Windows.Forms.AxHost.InvalidActiveXStateException("FullScreen", System.Windows.Forms.AxHost.ActiveXInvokeKind.PropertySet)
-            ouxCTR3p8.FullScreen = value
+            If (Me.ocx Is Nothing) Then Throw New System.Windows.Forms.AxHost.InvalidActiveXStateException("FullScreen", System.Windows.Forms.AxHost.ActiveXInvokeKind.PropertySet)
+            ocx.FullScreen = value
         End Set
     End Property
 
     <System.Runtime.InteropServices.DispIdAttribute(200), System.ComponentModel.Browsable(False), System.ComponentModel.DesignerSerializationVisibilityAttribute(System.ComponentModel.DesignerSerializationVisibility.Hidden)> _
     Public Overridable ReadOnly Property AdvancedSettings3() As MSTSCLib.IMsRdpClientAdvancedSettings2
         Get
-            If (Me.ouxCTR3p8 Is Nothing) Then Throw New System.Windows.Forms.AxHost.InvalidActiveXStateException("AdvancedSettings3", System.Windows.Forms.AxHost.ActiveXInvokeKind.PropertyGet)
-            Return ouxCTR3p8.AdvancedSettings3
+            If (Me.ocx Is Nothing) Then Throw New System.Windows.Forms.AxHost.InvalidActiveXStateException("AdvancedSettings3", System.Windows.Forms.AxHost.ActiveXInvokeKind.PropertyGet)
+            Return ocx.AdvancedSettings3
         End Get
     End Property
 
     <System.Runtime.InteropServices.DispIdAttribute(201), System.ComponentModel.DesignerSerializationVisibilityAttribute(System.ComponentModel.DesignerSerializationVisibility.Hidden)> _
     Public Overridable Property ConnectedStatusText() As String
         Get
-            If (Me.ouxCTR3p8 Is Nothing) Then Throw New System.Windows.Forms.AxHost.InvalidActiveXStateException("ConnectedStatusText", System.Windows.Forms.AxHost.ActiveXInvokeKind.PropertyGet)
-            Return ouxCTR3p8.ConnectedStatusText
+            If (Me.ocx Is Nothing) Then Throw New System.Windows.Forms.AxHost.InvalidActiveXStateException("ConnectedStatusText", System.Windows.Forms.AxHost.ActiveXInvokeKind.PropertyGet)
+            Return ocx.ConnectedStatusText
         End Get
         Set(ByVal value As String)
-            If (Me.ouxCTR3p8 Is Nothing) Then Throw New System.Windows.Forms.AxHost.InvalidActiveXStateException("ConnectedStatusText", System.Windows.Forms.AxHost.ActiveXInvokeKind.PropertySet)
-            ouxCTR3p8.ConnectedStatusText = value
+            If (Me.ocx Is Nothing) Then Throw New System.Windows.Forms.AxHost.InvalidActiveXStateException("ConnectedStatusText", System.Windows.Forms.AxHost.ActiveXInvokeKind.PropertySet)
+            ocx.ConnectedStatusText = value
         End Set
     End Property
 
@@ -315,55 +315,55 @@ Partial Public Class AxMsRdpClient2a
 
     <System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.NoInlining)> _
     Public Overridable Sub SetVirtualChannelOptions(ByVal chanName As String, ByVal chanOptions As Integer)
-        If (Me.ouxCTR3p8 Is Nothing) Then Throw New System.Windows.Forms.AxHost.InvalidActiveXStateException("SetVirtualChannelOptions", System.Windows.Forms.AxHost.ActiveXInvokeKind.MethodInvoke)
-        ouxCTR3p8.SetVirtualChannelOptions(chanName, chanOptions)
+        If (Me.ocx Is Nothing) Then Throw New System.Windows.Forms.AxHost.InvalidActiveXStateException("SetVirtualChannelOptions", System.Windows.Forms.AxHost.ActiveXInvokeKind.MethodInvoke)
+        ocx.SetVirtualChannelOptions(chanName, chanOptions)
     End Sub
 
     <System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.NoInlining)> _
     Public Overridable Function GetVirtualChannelOptions(ByVal chanName As String) As Integer
-        If (Me.ouxCTR3p8 Is Nothing) Then Throw New System.Windows.Forms.AxHost.InvalidActiveXStateException("GetVirtualChannelOptions", System.Windows.Forms.AxHost.ActiveXInvokeKind.MethodInvoke)
+        If (Me.ocx Is Nothing) Then Throw New System.Windows.Forms.AxHost.InvalidActiveXStateException("GetVirtualChannelOptions", System.Windows.Forms.AxHost.ActiveXInvokeKind.MethodInvoke)
         Dim pChanOptions As Integer
-        pChanOptions = ouxCTR3p8.GetVirtualChannelOptions(chanName)
+        pChanOptions = ocx.GetVirtualChannelOptions(chanName)
         Return pChanOptions
     End Function
 
     <System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.NoInlining)> _
     Public Overridable Function RequestClose() As MSTSCLib.ControlCloseStatus
-        If (Me.ouxCTR3p8 Is Nothing) Then Throw New System.Windows.Forms.AxHost.InvalidActiveXStateException("RequestClose", System.Windows.Forms.AxHost.ActiveXInvokeKind.MethodInvoke)
+        If (Me.ocx Is Nothing) Then Throw New System.Windows.Forms.AxHost.InvalidActiveXStateException("RequestClose", System.Windows.Forms.AxHost.ActiveXInvokeKind.MethodInvoke)
         Dim pCloseStatus As MSTSCLib.ControlCloseStatus
-        pCloseStatus = ouxCTR3p8.RequestClose()
+        pCloseStatus = ocx.RequestClose()
         Return pCloseStatus
     End Function
 
     <System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.NoInlining)> _
     Public Overridable Sub Connect()
-        If (Me.ouxCTR3p8 Is Nothing) Then Throw New System.Windows.Forms.AxHost.InvalidActiveXStateException("Connect", System.Windows.Forms.AxHost.ActiveXInvokeKind.MethodInvoke)
-        ouxCTR3p8.Connect()
+        If (Me.ocx Is Nothing) Then Throw New System.Windows.Forms.AxHost.InvalidActiveXStateException("Connect", System.Windows.Forms.AxHost.ActiveXInvokeKind.MethodInvoke)
+        ocx.Connect()
     End Sub
 
     <System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.NoInlining)> _
     Public Overridable Sub Disconnect()
-        If (Me.ouxCTR3p8 Is Nothing) Then Throw New System.Windows.Forms.AxHost.InvalidActiveXStateException("Disconnect", System.Windows.Forms.AxHost.ActiveXInvokeKind.MethodInvoke)
-        ouxCTR3p8.Disconnect()
+        If (Me.ocx Is Nothing) Then Throw New System.Windows.Forms.AxHost.InvalidActiveXStateException("Disconnect", System.Windows.Forms.AxHost.ActiveXInvokeKind.MethodInvoke)
+        ocx.Disconnect()
     End Sub
 
     <System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.NoInlining)> _
     Public Overridable Sub CreateVirtualChannels(ByVal newVal As String)
-        If (Me.ouxCTR3p8 Is Nothing) Then Throw New System.Windows.Forms.AxHost.InvalidActiveXStateException("CreateVirtualChannels", System.Windows.Forms.AxHost.ActiveXInvokeKind.MethodInvoke)
-        ouxCTR3p8.CreateVirtualChannels(newVal)
+        If (Me.ocx Is Nothing) Then Throw New System.Windows.Forms.AxHost.InvalidActiveXStateException("CreateVirtualChannels", System.Windows.Forms.AxHost.ActiveXInvokeKind.MethodInvoke)
+        ocx.CreateVirtualChannels(newVal)
     End Sub
 
     <System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.NoInlining)> _
     Public Overridable Sub SendOnVirtualChannel(ByVal chanName As String, ByVal chanData As String)
-        If (Me.ouxCTR3p8 Is Nothing) Then Throw New System.Windows.Forms.AxHost.InvalidActiveXStateException("SendOnVirtualChannel", System.Windows.Forms.AxHost.ActiveXInvokeKind.MethodInvoke)
-        ouxCTR3p8.SendOnVirtualChannel(chanName, chanData)
+        If (Me.ocx Is Nothing) Then Throw New System.Windows.Forms.AxHost.InvalidActiveXStateException("SendOnVirtualChannel", System.Windows.Forms.AxHost.ActiveXInvokeKind.MethodInvoke)
+        ocx.SendOnVirtualChannel(chanName, chanData)
     End Sub
 
     <System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.NoInlining)> _
     Protected Overrides Sub CreateSink()
         Try
-            Me.IjGT5SRGF = New AxMsRdpClient2aEventMulticaster(Me)
-            Me.lLI4MKN9K = New System.Windows.Forms.AxHost.ConnectionPointCookie(Me.ouxCTR3p8, Me.IjGT5SRGF, GetType(MSTSCLib.IMsTscAxEvents))
+            Me.eventMulticaster = New AxMsRdpClient2aEventMulticaster(Me)
+            Me.cookie = New System.Windows.Forms.AxHost.ConnectionPointCookie(Me.ocx, Me.eventMulticaster, GetType(MSTSCLib.IMsTscAxEvents))
         Catch
         End Try
     End Sub
@@ -371,7 +371,7 @@ Partial Public Class AxMsRdpClient2a
     <System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.NoInlining)> _
     Protected Overrides Sub DetachSink()
         Try
-            Me.lLI4MKN9K.Disconnect()
+            Me.cookie.Disconnect()
         Catch
         End Try
     End Sub
@@ -379,7 +379,7 @@ Partial Public Class AxMsRdpClient2a
     <System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.NoInlining)> _
     Protected Overrides Sub AttachInterfaces()
         Try
-            Me.ouxCTR3p8 = CType(Me.GetOcx(), MSTSCLib.IMsRdpClient2)
+            Me.ocx = CType(Me.GetOcx(), MSTSCLib.IMsRdpClient2)
         Catch
         End Try
     End Sub
