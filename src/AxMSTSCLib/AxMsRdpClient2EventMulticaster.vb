@@ -107,8 +107,7 @@ Namespace AxMSTSCLib
         ''' </summary>
         Public Overridable Function OnConfirmClose() As Boolean Implements MSTSCLib.IMsTscAxEvents.OnConfirmClose
             Dim e As IMsTscAxEvents_OnConfirmCloseEvent = New IMsTscAxEvents_OnConfirmCloseEvent()
-            Dim ret_val As Boolean = Me._parent.RaiseOnOnConfirmClose(Me._parent, e)
-            Return ret_val
+            Return Me._parent.RaiseOnOnConfirmClose(Me._parent, e)
         End Function
 
         ''' <summary>
@@ -117,8 +116,7 @@ Namespace AxMSTSCLib
         ''' </summary>
         Public Overridable Function OnReceivedTSPublicKey(ByVal publicKey As String) As Boolean Implements MSTSCLib.IMsTscAxEvents.OnReceivedTSPublicKey
             Dim e As IMsTscAxEvents_OnReceivedTSPublicKeyEvent = New IMsTscAxEvents_OnReceivedTSPublicKeyEvent(publicKey)
-            Dim ret_val As Boolean = Me._parent.RaiseOnOnReceivedTSPublicKey(Me._parent, e)
-            Return ret_val
+            Return Me._parent.RaiseOnOnReceivedTSPublicKey(Me._parent, e)
         End Function
 
         ''' <summary>
@@ -128,8 +126,7 @@ Namespace AxMSTSCLib
         ''' </summary>
         Public Overridable Function OnAutoReconnecting(ByVal disconnectReason As Integer, ByVal attemptCount As Integer) As MSTSCLib.AutoReconnectContinueState Implements MSTSCLib.IMsTscAxEvents.OnAutoReconnecting
             Dim e As IMsTscAxEvents_OnAutoReconnectingEvent = New IMsTscAxEvents_OnAutoReconnectingEvent(disconnectReason, attemptCount)
-            Dim ret_val As MSTSCLib.AutoReconnectContinueState = Me._parent.RaiseOnOnAutoReconnecting(Me._parent, e)
-            Return ret_val
+            Return Me._parent.RaiseOnOnAutoReconnecting(Me._parent, e)
         End Function
 
         Public Overridable Sub OnAuthenticationWarningDisplayed() Implements MSTSCLib.IMsTscAxEvents.OnAuthenticationWarningDisplayed

@@ -105,8 +105,7 @@ Public Class AxMsRdpClient2aEventMulticaster
     ''' </summary>
     Public Overridable Function OnConfirmClose() As System.Boolean Implements IMsTscAxEvents.OnConfirmClose
         Dim e As New IMsTscAxEvents_OnConfirmCloseEvent()
-        Dim m As Boolean = parent.OnOnConfirmCloseEventHandler(parent, e)
-        Return m
+        Return parent.OnOnConfirmCloseEventHandler(parent, e)
     End Function
 
     ''' <summary>
@@ -115,8 +114,7 @@ Public Class AxMsRdpClient2aEventMulticaster
     ''' </summary>
     Public Overridable Function OnReceivedTSPublicKey(ByVal publicKey As System.String) As System.Boolean Implements IMsTscAxEvents.OnReceivedTSPublicKey
         Dim e As New IMsTscAxEvents_OnReceivedTSPublicKeyEvent(publicKey)
-        Dim m As Boolean = parent.OnOnReceivedTSPublicKeyEventHandler(parent, e)
-        Return m
+        Return parent.OnOnReceivedTSPublicKeyEventHandler(parent, e)
     End Function
 
     ''' <summary>
@@ -125,8 +123,7 @@ Public Class AxMsRdpClient2aEventMulticaster
     ''' </summary>
     Public Overridable Function OnAutoReconnecting(ByVal disconnectReason As System.Int32, ByVal attemptCount As System.Int32) As MSTSCLib.AutoReconnectContinueState Implements IMsTscAxEvents.OnAutoReconnecting
         Dim e As New IMsTscAxEvents_OnAutoReconnectingEvent(disconnectReason, attemptCount)
-        Dim m As MSTSCLib.AutoReconnectContinueState = parent.OnOnAutoReconnectingEventHandler(parent, e)
-        Return m
+        Return parent.OnOnAutoReconnectingEventHandler(parent, e)
     End Function
 
     Public Overridable Sub OnAuthenticationWarningDisplayed() Implements IMsTscAxEvents.OnAuthenticationWarningDisplayed

@@ -99,16 +99,14 @@ Public Class AxMsRdpClient3NotSafeForScriptingEventMulticaster
         Dim e As New IMsTscAxEvents_OnConfirmCloseEvent()
         ' The Boolean from the wrapper is the answer returned to the control. The handlers' choice
         ' reaches the control only through this return value, so it must not be discarded.
-        Dim result As Boolean = Me.parent.RaiseOnConfirmClose(Me.parent, e)
-        Return result
+        Return Me.parent.RaiseOnConfirmClose(Me.parent, e)
     End Function
 
     Public Overridable Function OnReceivedTSPublicKey(ByVal publicKey As String) As Boolean Implements MSTSCLib.IMsTscAxEvents.OnReceivedTSPublicKey
         Dim e As New IMsTscAxEvents_OnReceivedTSPublicKeyEvent(publicKey)
         ' As with OnConfirmClose, the handlers' Boolean decision about the received public key is
         ' returned to the control unchanged.
-        Dim result As Boolean = Me.parent.RaiseOnReceivedTSPublicKey(Me.parent, e)
-        Return result
+        Return Me.parent.RaiseOnReceivedTSPublicKey(Me.parent, e)
     End Function
 
     Public Overridable Function OnAutoReconnecting(ByVal disconnectReason As Integer, ByVal attemptCount As Integer) As MSTSCLib.AutoReconnectContinueState Implements MSTSCLib.IMsTscAxEvents.OnAutoReconnecting
@@ -116,8 +114,7 @@ Public Class AxMsRdpClient3NotSafeForScriptingEventMulticaster
         ' The AutoReconnectContinueState chosen by the handlers goes back to the control.
         ' OnAutoReconnecting2 below is a Sub, so through that event the handlers can report
         ' nothing back to the control.
-        Dim result As MSTSCLib.AutoReconnectContinueState = Me.parent.RaiseOnAutoReconnecting(Me.parent, e)
-        Return result
+        Return Me.parent.RaiseOnAutoReconnecting(Me.parent, e)
     End Function
 
     Public Overridable Sub OnAuthenticationWarningDisplayed() Implements MSTSCLib.IMsTscAxEvents.OnAuthenticationWarningDisplayed

@@ -102,24 +102,21 @@ Namespace AxMSTSCLib
 		Dim e As IMsTscAxEvents_OnConfirmCloseEvent = New IMsTscAxEvents_OnConfirmCloseEvent()
 		' Whatever Boolean the wrapper returns becomes the answer the control gets to its close
 		' prompt. This method adds no default and no check of its own.
-		Dim m As Boolean = parentControl.RaiseOnConfirmClose(parentControl, e)
-		Return m
+		Return parentControl.RaiseOnConfirmClose(parentControl, e)
 	End Function
 
 	Public Overridable Function OnReceivedTSPublicKey(ByVal publicKey As String) As Boolean Implements MSTSCLib.IMsTscAxEvents.OnReceivedTSPublicKey
 		Dim e As IMsTscAxEvents_OnReceivedTSPublicKeyEvent = New IMsTscAxEvents_OnReceivedTSPublicKeyEvent(publicKey)
 		' The wrapper's Boolean is passed straight back as the control's answer to the received
 		' server public key. The key string goes to handlers unchanged.
-		Dim m As Boolean = parentControl.RaiseOnReceivedTSPublicKey(parentControl, e)
-		Return m
+		Return parentControl.RaiseOnReceivedTSPublicKey(parentControl, e)
 	End Function
 
 	Public Overridable Function OnAutoReconnecting(ByVal disconnectReason As Integer, ByVal attemptCount As Integer) As MSTSCLib.AutoReconnectContinueState Implements MSTSCLib.IMsTscAxEvents.OnAutoReconnecting
 		Dim e As IMsTscAxEvents_OnAutoReconnectingEvent = New IMsTscAxEvents_OnAutoReconnectingEvent(disconnectReason, attemptCount)
 		' The continue state the wrapper returns tells the control how to go on with this
 		' reconnect attempt. It is returned to the control unchanged.
-		Dim m As MSTSCLib.AutoReconnectContinueState = parentControl.RaiseOnAutoReconnecting(parentControl, e)
-		Return m
+		Return parentControl.RaiseOnAutoReconnecting(parentControl, e)
 	End Function
 
 	Public Overridable Sub OnAuthenticationWarningDisplayed() Implements MSTSCLib.IMsTscAxEvents.OnAuthenticationWarningDisplayed

@@ -119,8 +119,7 @@ Namespace AxMSTSCLib
         ''' </summary>
         Public Overridable Function OnConfirmClose() As Boolean Implements MSTSCLib.IMsTscAxEvents.OnConfirmClose
             Dim e As IMsTscAxEvents_OnConfirmCloseEvent = New IMsTscAxEvents_OnConfirmCloseEvent
-            Dim m As Boolean = Me.parent.RaiseOnConfirmClose(Me.parent, e)
-            Return m
+            Return Me.parent.RaiseOnConfirmClose(Me.parent, e)
         End Function
         
         ''' <summary>
@@ -129,8 +128,7 @@ Namespace AxMSTSCLib
         ''' </summary>
         Public Overridable Function OnReceivedTSPublicKey(ByVal publicKey As String) As Boolean Implements MSTSCLib.IMsTscAxEvents.OnReceivedTSPublicKey
             Dim e As IMsTscAxEvents_OnReceivedTSPublicKeyEvent = New IMsTscAxEvents_OnReceivedTSPublicKeyEvent(publicKey)
-            Dim m As Boolean = Me.parent.RaiseOnReceivedTSPublicKey(Me.parent, e)
-            Return m
+            Return Me.parent.RaiseOnReceivedTSPublicKey(Me.parent, e)
         End Function
         
         ''' <summary>
@@ -139,8 +137,7 @@ Namespace AxMSTSCLib
         ''' </summary>
         Public Overridable Function OnAutoReconnecting(ByVal disconnectReason As Integer, ByVal attemptCount As Integer) As MSTSCLib.AutoReconnectContinueState Implements MSTSCLib.IMsTscAxEvents.OnAutoReconnecting
             Dim e As IMsTscAxEvents_OnAutoReconnectingEvent = New IMsTscAxEvents_OnAutoReconnectingEvent(disconnectReason, attemptCount)
-            Dim m As MSTSCLib.AutoReconnectContinueState = Me.parent.RaiseOnAutoReconnecting(Me.parent, e)
-            Return m
+            Return Me.parent.RaiseOnAutoReconnecting(Me.parent, e)
         End Function
         
         Public Overridable Sub OnAuthenticationWarningDisplayed() Implements MSTSCLib.IMsTscAxEvents.OnAuthenticationWarningDisplayed

@@ -106,29 +106,23 @@ Public Class AxMsRdpClient6NotSafeForScriptingEventMulticaster
 
     Public Overridable Function OnConfirmClose() As Boolean Implements MSTSCLib.IMsTscAxEvents.OnConfirmClose
         Dim myEvent As New IMsTscAxEvents_OnConfirmCloseEvent
-        Dim myBoolean As Boolean
         ' The host's Boolean answer becomes the result of this COM call, so the client receives
         ' whatever the handler decided rather than a fixed value.
-        myBoolean = Me.parent.RaiseOnOnConfirmClose(Me.parent, myEvent)
-        Return myBoolean
+        Return Me.parent.RaiseOnOnConfirmClose(Me.parent, myEvent)
     End Function
 
     Public Overridable Function OnReceivedTSPublicKey(ByVal publicKey As String) As Boolean Implements MSTSCLib.IMsTscAxEvents.OnReceivedTSPublicKey
         Dim myEvent As New IMsTscAxEvents_OnReceivedTSPublicKeyEvent(publicKey)
-        Dim myBoolean As Boolean
         ' The host's answer for this public key is returned to the client unchanged; this class
         ' adds no check of its own.
-        myBoolean = Me.parent.RaiseOnOnReceivedTSPublicKey(Me.parent, myEvent)
-        Return myBoolean
+        Return Me.parent.RaiseOnOnReceivedTSPublicKey(Me.parent, myEvent)
     End Function
 
     Public Overridable Function OnAutoReconnecting(ByVal disconnectReason As Integer, ByVal attemptCount As Integer) As MSTSCLib.AutoReconnectContinueState Implements MSTSCLib.IMsTscAxEvents.OnAutoReconnecting
         Dim myEvent As New IMsTscAxEvents_OnAutoReconnectingEvent(disconnectReason, attemptCount)
-        Dim myAutoReconnectContinueState As MSTSCLib.AutoReconnectContinueState
         ' The continue state chosen by the host goes back to the client as the call's result,
         ' which is how the host can steer the reconnect attempt.
-        myAutoReconnectContinueState = Me.parent.RaiseOnOnAutoReconnecting(Me.parent, myEvent)
-        Return myAutoReconnectContinueState
+        Return Me.parent.RaiseOnOnAutoReconnecting(Me.parent, myEvent)
     End Function
 
     Public Overridable Sub OnAuthenticationWarningDisplayed() Implements MSTSCLib.IMsTscAxEvents.OnAuthenticationWarningDisplayed

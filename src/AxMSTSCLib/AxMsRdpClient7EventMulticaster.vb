@@ -109,8 +109,7 @@ Public Class AxMsRdpClient7EventMulticaster
         Dim e As AxMSTSCLib.IMsTscAxEvents_OnConfirmCloseEvent = New AxMSTSCLib.IMsTscAxEvents_OnConfirmCloseEvent
         ' The raise call's result is passed straight back; nothing here adds a default or
         ' overrides the handlers' answer.
-        Dim m As Boolean = Me.parentControl.RaiseOnOnConfirmClose(Me.parentControl, e)
-        Return m
+        Return Me.parentControl.RaiseOnOnConfirmClose(Me.parentControl, e)
     End Function
 
     ''' <summary>
@@ -119,8 +118,7 @@ Public Class AxMsRdpClient7EventMulticaster
     ''' </summary>
     Public Overridable Function OnReceivedTSPublicKey(ByVal publicKey As String) As Boolean Implements MSTSCLib.IMsTscAxEvents.OnReceivedTSPublicKey
         Dim e As AxMSTSCLib.IMsTscAxEvents_OnReceivedTSPublicKeyEvent = New AxMSTSCLib.IMsTscAxEvents_OnReceivedTSPublicKeyEvent(publicKey)
-        Dim m As Boolean = Me.parentControl.RaiseOnOnReceivedTSPublicKey(Me.parentControl, e)
-        Return m
+        Return Me.parentControl.RaiseOnOnReceivedTSPublicKey(Me.parentControl, e)
     End Function
 
     ''' <summary>
@@ -129,8 +127,7 @@ Public Class AxMsRdpClient7EventMulticaster
     ''' </summary>
     Public Overridable Function OnAutoReconnecting(ByVal disconnectReason As Integer, ByVal attemptCount As Integer) As MSTSCLib.AutoReconnectContinueState Implements MSTSCLib.IMsTscAxEvents.OnAutoReconnecting
         Dim e As AxMSTSCLib.IMsTscAxEvents_OnAutoReconnectingEvent = New AxMSTSCLib.IMsTscAxEvents_OnAutoReconnectingEvent(disconnectReason, attemptCount)
-        Dim m As MSTSCLib.AutoReconnectContinueState = Me.parentControl.RaiseOnOnAutoReconnecting(Me.parentControl, e)
-        Return m
+        Return Me.parentControl.RaiseOnOnAutoReconnecting(Me.parentControl, e)
     End Function
 
     Public Overridable Sub OnAuthenticationWarningDisplayed() Implements MSTSCLib.IMsTscAxEvents.OnAuthenticationWarningDisplayed

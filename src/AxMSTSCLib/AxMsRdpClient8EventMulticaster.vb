@@ -103,24 +103,21 @@ Namespace AxMSTSCLib
         Dim e As New IMsTscAxEvents_OnConfirmCloseEvent()
         ' The Boolean the handlers produce is the control's answer to the close request; it is
         ' returned without change.
-        Dim m As Boolean = parent.RaiseOnOnConfirmClose(parent, e)
-        Return m
+        Return parent.RaiseOnOnConfirmClose(parent, e)
     End Function
 
     Public Overridable Function OnReceivedTSPublicKey(ByVal publicKey As String) As Boolean Implements MSTSCLib.IMsTscAxEvents.OnReceivedTSPublicKey
         Dim e As New IMsTscAxEvents_OnReceivedTSPublicKeyEvent(publicKey)
         ' The handlers' Boolean verdict on the server's public key is returned to the control
         ' unchanged, so the hosting control decides the outcome.
-        Dim m As Boolean = parent.RaiseOnOnReceivedTSPublicKey(parent, e)
-        Return m
+        Return parent.RaiseOnOnReceivedTSPublicKey(parent, e)
     End Function
 
     Public Overridable Function OnAutoReconnecting(ByVal disconnectReason As Integer, ByVal attemptCount As Integer) As MSTSCLib.AutoReconnectContinueState Implements MSTSCLib.IMsTscAxEvents.OnAutoReconnecting
         Dim e As New IMsTscAxEvents_OnAutoReconnectingEvent(disconnectReason, attemptCount)
         ' The handlers' AutoReconnectContinueState is returned straight to the control, so the
         ' hosting control decides whether each reconnection attempt goes on.
-        Dim m As MSTSCLib.AutoReconnectContinueState = parent.RaiseOnOnAutoReconnecting(parent, e)
-        Return m
+        Return parent.RaiseOnOnAutoReconnecting(parent, e)
     End Function
 
     Public Overridable Sub OnAuthenticationWarningDisplayed() Implements MSTSCLib.IMsTscAxEvents.OnAuthenticationWarningDisplayed

@@ -96,10 +96,7 @@ Public Class AxMsRdpClient8NotSafeForScriptingEventMulticaster
     ''' </summary>
     Public Overridable Function OnConfirmClose() As Boolean Implements MSTSCLib.IMsTscAxEvents.OnConfirmClose
         Dim e As IMsTscAxEvents_OnConfirmCloseEvent = New IMsTscAxEvents_OnConfirmCloseEvent
-        Dim tmpret As Boolean
-        tmpret = parent.RaiseOnOnConfirmClose(parent, e)
-
-        Return tmpret
+        Return parent.RaiseOnOnConfirmClose(parent, e)
     End Function
     ''' <summary>
     ''' The public key string is wrapped as received, and the parent's Boolean is handed back to the
@@ -107,10 +104,7 @@ Public Class AxMsRdpClient8NotSafeForScriptingEventMulticaster
     ''' </summary>
     Public Overridable Function OnReceivedTSPublicKey(ByVal publicKey As String) As Boolean Implements MSTSCLib.IMsTscAxEvents.OnReceivedTSPublicKey
         Dim e As IMsTscAxEvents_OnReceivedTSPublicKeyEvent = New IMsTscAxEvents_OnReceivedTSPublicKeyEvent(publicKey)
-        Dim tmpret As Boolean
-        tmpret = parent.RaiseOnOnReceivedTSPublicKey(parent, e)
-
-        Return tmpret
+        Return parent.RaiseOnOnReceivedTSPublicKey(parent, e)
     End Function
     ''' <summary>
     ''' Whatever AutoReconnectContinueState the parent returns goes back unchanged to the control as
@@ -118,10 +112,7 @@ Public Class AxMsRdpClient8NotSafeForScriptingEventMulticaster
     ''' </summary>
     Public Overridable Function OnAutoReconnecting(ByVal disconnectReason As Integer, ByVal attemptCount As Integer) As MSTSCLib.AutoReconnectContinueState Implements MSTSCLib.IMsTscAxEvents.OnAutoReconnecting
         Dim e As IMsTscAxEvents_OnAutoReconnectingEvent = New IMsTscAxEvents_OnAutoReconnectingEvent(disconnectReason, attemptCount)
-        Dim tmpret As MSTSCLib.AutoReconnectContinueState
-        tmpret = parent.RaiseOnOnAutoReconnecting(parent, e)
-
-        Return tmpret
+        Return parent.RaiseOnOnAutoReconnecting(parent, e)
     End Function
     Public Overridable Sub OnAuthenticationWarningDisplayed() Implements MSTSCLib.IMsTscAxEvents.OnAuthenticationWarningDisplayed
         Dim e As System.EventArgs = New System.EventArgs

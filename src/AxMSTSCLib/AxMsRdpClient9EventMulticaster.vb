@@ -103,24 +103,21 @@ Public Class AxMsRdpClient9EventMulticaster
         Dim oEvent As IMsTscAxEvents_OnConfirmCloseEvent = New IMsTscAxEvents_OnConfirmCloseEvent()
         ' The Boolean from the parent's raise method is handed straight back to the control as the
         ' answer to the close question. It is not altered or defaulted here.
-        Dim result As Boolean = parent.RaiseOnOnConfirmClose(parent, oEvent)
-        Return result
+        Return parent.RaiseOnOnConfirmClose(parent, oEvent)
     End Function
 
     Public Overridable Function OnReceivedTSPublicKey(ByVal publicKey As String) As Boolean Implements MSTSCLib.IMsTscAxEvents.OnReceivedTSPublicKey
         Dim oEvent As IMsTscAxEvents_OnReceivedTSPublicKeyEvent = New IMsTscAxEvents_OnReceivedTSPublicKeyEvent(publicKey)
         ' The parent's result for the received public key goes back to the control unchanged. It
         ' is the only answer the control gets for this event.
-        Dim result As Boolean = parent.RaiseOnOnReceivedTSPublicKey(parent, oEvent)
-        Return result
+        Return parent.RaiseOnOnReceivedTSPublicKey(parent, oEvent)
     End Function
 
     Public Overridable Function OnAutoReconnecting(ByVal disconnectReason As Integer, ByVal attemptCount As Integer) As MSTSCLib.AutoReconnectContinueState Implements MSTSCLib.IMsTscAxEvents.OnAutoReconnecting
         Dim oEvent As IMsTscAxEvents_OnAutoReconnectingEvent = New IMsTscAxEvents_OnAutoReconnectingEvent(disconnectReason, attemptCount)
         ' Whatever AutoReconnectContinueState the parent returns is what the control receives for
         ' this reconnect attempt.
-        Dim result As MSTSCLib.AutoReconnectContinueState = parent.RaiseOnOnAutoReconnecting(parent, oEvent)
-        Return result
+        Return parent.RaiseOnOnAutoReconnecting(parent, oEvent)
     End Function
 
     Public Overridable Sub OnAuthenticationWarningDisplayed() Implements MSTSCLib.IMsTscAxEvents.OnAuthenticationWarningDisplayed

@@ -110,24 +110,21 @@ Namespace AxMSTSCLib
             Dim e As IMsTscAxEvents_OnConfirmCloseEvent = New IMsTscAxEvents_OnConfirmCloseEvent
             ' The host's result is returned to the control as its answer to the close request. The
             ' Boolean comes only from RaiseOnOnConfirmClose; this sink adds no value of its own.
-            Dim m As Boolean = Me.parent.RaiseOnOnConfirmClose(Me.parent, e)
-            Return m
+            Return Me.parent.RaiseOnOnConfirmClose(Me.parent, e)
         End Function
 
         Public Overridable Function OnReceivedTSPublicKey(ByVal publicKey As String) As Boolean Implements IMsTscAxEvents.OnReceivedTSPublicKey
             Dim e As IMsTscAxEvents_OnReceivedTSPublicKeyEvent = New IMsTscAxEvents_OnReceivedTSPublicKeyEvent(publicKey)
             ' The Boolean from the host is the reply the control receives about the server public
             ' key. Nothing here inspects the key.
-            Dim m As Boolean = Me.parent.RaiseOnOnReceivedTSPublicKey(Me.parent, e)
-            Return m
+            Return Me.parent.RaiseOnOnReceivedTSPublicKey(Me.parent, e)
         End Function
 
         Public Overridable Function OnAutoReconnecting(ByVal disconnectReason As Integer, ByVal attemptCount As Integer) As MSTSCLib.AutoReconnectContinueState Implements IMsTscAxEvents.OnAutoReconnecting
             Dim e As IMsTscAxEvents_OnAutoReconnectingEvent = New IMsTscAxEvents_OnAutoReconnectingEvent(disconnectReason, attemptCount)
             ' The AutoReconnectContinueState the host returns goes back to the control unchanged
             ' and becomes its answer for this reconnect attempt.
-            Dim m As MSTSCLib.AutoReconnectContinueState = Me.parent.RaiseOnOnAutoReconnecting(Me.parent, e)
-            Return m
+            Return Me.parent.RaiseOnOnAutoReconnecting(Me.parent, e)
         End Function
 
         Public Overridable Sub OnAuthenticationWarningDisplayed() Implements IMsTscAxEvents.OnAuthenticationWarningDisplayed

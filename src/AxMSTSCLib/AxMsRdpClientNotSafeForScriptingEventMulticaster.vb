@@ -110,24 +110,20 @@ Public Class AxMsRdpClientNotSafeForScriptingEventMulticaster
         Dim e as New AxMSTSCLib.IMsTscAxEvents_OnConfirmCloseEvent()
         ' The Boolean from the handler is the value the control receives for its close
         ' confirmation, so it is returned unchanged.
-        Dim result As Boolean = parent.RaiseOnConfirmClose(parent, e)
-        Return result
+        Return parent.RaiseOnConfirmClose(parent, e)
     End Function
 
     Public Overridable Function OnReceivedTSPublicKey(ByVal publicKey As String) As Boolean Implements MSTSCLib.IMsTscAxEvents.OnReceivedTSPublicKey
         Dim e as New AxMSTSCLib.IMsTscAxEvents_OnReceivedTSPublicKeyEvent(publicKey)
-        ' The raise result is converted to Boolean before it returns to the control. Under Option
-        ' Strict Off, a value that cannot convert throws here, inside the COM callback.
-        Dim result As Boolean = CType(parent.RaiseOnReceivedTSPublicKey(parent, e), Boolean)
-        Return result
+        ' The raise result is returned to the control as its answer for the received public key.
+        Return parent.RaiseOnReceivedTSPublicKey(parent, e)
     End Function
 
     Public Overridable Function OnAutoReconnecting(ByVal disconnectReason As Integer, ByVal attemptCount As Integer) As MSTSCLib.AutoReconnectContinueState Implements MSTSCLib.IMsTscAxEvents.OnAutoReconnecting
         Dim e as New AxMSTSCLib.IMsTscAxEvents_OnAutoReconnectingEvent(disconnectReason, attemptCount)
-        ' The handler's answer is converted to AutoReconnectContinueState and handed back to the
-        ' control, which uses it as the decision on whether reconnecting goes on.
-        Dim result As MSTSCLib.AutoReconnectContinueState = CType(parent.RaiseOnAutoReconnecting(parent, e), MSTSCLib.AutoReconnectContinueState)
-        Return result
+        ' The handler's answer is handed back to the control, which uses it as the decision on
+        ' whether reconnecting goes on.
+        Return parent.RaiseOnAutoReconnecting(parent, e)
     End Function
 
     Public Overridable Sub OnAuthenticationWarningDisplayed() Implements MSTSCLib.IMsTscAxEvents.OnAuthenticationWarningDisplayed

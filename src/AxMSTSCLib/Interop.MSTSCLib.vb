@@ -330,16 +330,14 @@ Public Delegate Sub IMsTscAxEvents_OnAutoReconnecting2EventHandler(ByVal sender 
         ' The Boolean decided by the hosting control's handlers is returned unchanged to the
         ' remote desktop control, which acts on it. This is one of only three callbacks whose
         ' outcome flows back to the control.
-        Dim m As Boolean = _parent.RaiseOnOnConfirmClose(_parent, e)
-        Return m
+        Return _parent.RaiseOnOnConfirmClose(_parent, e)
     End Function
 
     Public Overridable Function OnReceivedTSPublicKey(ByVal publicKey As String) As Boolean Implements MSTSCLib.IMsTscAxEvents.OnReceivedTSPublicKey
         Dim e As New IMsTscAxEvents_OnReceivedTSPublicKeyEvent(publicKey)
         ' The answer from the handlers to the received public key goes straight back to the
         ' control as the return value. Nothing here inspects or alters it.
-        Dim m As Boolean = _parent.RaiseOnOnReceivedTSPublicKey(_parent, e)
-        Return m
+        Return _parent.RaiseOnOnReceivedTSPublicKey(_parent, e)
     End Function
 
     ''' <summary>
@@ -350,8 +348,7 @@ Public Delegate Sub IMsTscAxEvents_OnAutoReconnecting2EventHandler(ByVal sender 
         Dim e As New IMsTscAxEvents_OnAutoReconnectingEvent(disconnectReason, attemptCount)
         ' The continue state chosen by the handlers is handed back as is, so the reconnect attempt
         ' proceeds according to the hosting control's answer.
-        Dim m As MSTSCLib.AutoReconnectContinueState = _parent.RaiseOnOnAutoReconnecting(_parent, e)
-        Return m
+        Return _parent.RaiseOnOnAutoReconnecting(_parent, e)
     End Function
 
     Public Overridable Sub OnAuthenticationWarningDisplayed() Implements MSTSCLib.IMsTscAxEvents.OnAuthenticationWarningDisplayed
