@@ -1,6 +1,7 @@
 ''' <summary>
-''' Jobs 1 to 3: the main window's Load runs the licence check, which opens the register form; a code
-''' entered there is stored where the check reads it, and refused on this machine.
+''' Start, licence check and register: the main window's Load runs the licence check, which opens
+''' the register form; a code entered there is stored where the check reads it, and refused on this
+''' machine.
 ''' </summary>
 Public Class StartTests
     <Fact>

@@ -1,6 +1,6 @@
 ''' <summary>
-''' Jobs 6 and 7 for the wrappers of AxMSTSCLib. A wrapper constructs here, but its control never
-''' does, so the events are driven through each wrapper's own multicaster.
+''' The events and the member guard of the wrappers of AxMSTSCLib. A wrapper constructs here, but its
+''' control never does, so the events are driven through each wrapper's own multicaster.
 ''' </summary>
 Public Class WrapperTests
     ''' <summary>

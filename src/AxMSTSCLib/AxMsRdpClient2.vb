@@ -18,7 +18,7 @@ Partial Public Class AxMsRdpClient2
 	''' Receives the COM events and is handed this control. It is kept in a field so it lives as
 	''' long as the connection point cookie.
 	''' </summary>
-	Private myCP As AxMsRdpClient2EventMulticaster
+	Private eventMulticaster As AxMsRdpClient2EventMulticaster
 	''' <summary>
 	''' Cookie from the advise in CreateSink. DetachSink needs it to unadvise.
 	''' </summary>
@@ -473,14 +473,14 @@ Partial Public Class AxMsRdpClient2
 	End Sub
 	
 	''' <summary>
-	''' Advises the client's IMsTscAxEvents connection point to myCP, using the interface stored by
-	''' AttachInterfaces. The public On... events can only fire after this succeeds. An exception
+	''' Advises the client's IMsTscAxEvents connection point to eventMulticaster, using the interface
+	''' stored by AttachInterfaces. The public On... events can only fire after this succeeds. An exception
 	''' here is swallowed, which leaves connectionPoint Nothing.
 	''' </summary>
 	Protected Overrides Sub CreateSink()
 		Try
-			myCP = New AxMsRdpClient2EventMulticaster(Me)
-			connectionPoint = New System.Windows.Forms.AxHost.ConnectionPointCookie(iMsRdpClient2, myCP, GetType(MSTSCLib.IMsTscAxEvents))
+			eventMulticaster = New AxMsRdpClient2EventMulticaster(Me)
+			connectionPoint = New System.Windows.Forms.AxHost.ConnectionPointCookie(iMsRdpClient2, eventMulticaster, GetType(MSTSCLib.IMsTscAxEvents))
 		Catch ex As System.Exception
 		End Try
 	End Sub
